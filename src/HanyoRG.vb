@@ -15,7 +15,9 @@ Friend Class HanyoRG
 	Private g_bPopConnect As Boolean = False
 	Private g_bCancelRetr As Boolean = False
 
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Int32)
+    Private Sub Sleep(ByVal dwMilliseconds As Int32)
+        Win32Api.Sleep(dwMilliseconds)
+    End Sub
     'UPGRADE_WARNING: イベント HanyoRG.Activated は、フォーム ウィンドウがアクティブになるときに発生します。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="CEA5BFC5-3974-4C69-8D91-146D98A989E7"' をクリックしてください。
     Private Sub HanyoRG_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
 

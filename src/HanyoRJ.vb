@@ -23,7 +23,8 @@ Friend Class HanyoRJ
 	''' </summary>
 	Private g_bCancelRetr As Boolean = False
 	
-	<DllImport("kernel32", EntryPoint:="Sleep", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> Private Shared Sub Sleep(ByVal dwMilliseconds As Integer)
+	Private Shared Sub Sleep(ByVal dwMilliseconds As Integer)
+		Win32Api.Sleep(dwMilliseconds)
 	End Sub
 	
 	Private Sub HanyoRJ_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -246,10 +247,10 @@ Friend Class HanyoRJ
 			lngMailRcvSize = 0
 			
 			' Count and total bytes come from the selected rows of the list, not from the server.
-			For intRecCnt = 0 To NAAPC1.dtbMailRcvList.Rows.Count - 1
+			For intRecCnt = 0 To NAAP02.NAAPC1.dtbMailRcvList.Rows.Count - 1
 				
-				strMailRcv = CStr(NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("strSelectSW"))
-				lngMailSize = CInt(NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("lngMailSize"))
+				strMailRcv = CStr(NAAP02.NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("strSelectSW"))
+				lngMailSize = CInt(NAAP02.NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("lngMailSize"))
 				
 				If Not strMailRcv.Equals("0") Then
 					
@@ -365,13 +366,13 @@ Friend Class HanyoRJ
 			blnRtnCod = False
 			
 			'// 受信テーブルを検索
-			For intRecCnt = 0 To NAAPC1.dtbMailRcvList.Rows.Count - 1
+			For intRecCnt = 0 To NAAP02.NAAPC1.dtbMailRcvList.Rows.Count - 1
 				
-				strMailRcv = CStr(NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("strSelectSW"))
-				strUidl = CStr(NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("strUidl"))
-				strDenbnNm = CStr(NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("strDenbnNm"))
-				strMailSize = CInt(NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("lngMailSize"))
-				strDate = CStr(NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("strDate"))
+				strMailRcv = CStr(NAAP02.NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("strSelectSW"))
+				strUidl = CStr(NAAP02.NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("strUidl"))
+				strDenbnNm = CStr(NAAP02.NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("strDenbnNm"))
+				strMailSize = CInt(NAAP02.NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("lngMailSize"))
+				strDate = CStr(NAAP02.NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("strDate"))
 				
 				' A row matches only when it has the same UIDL and is selected (strSelectSW not
 				' "0"). Only the first such row is used.
@@ -380,7 +381,7 @@ Friend Class HanyoRJ
 					blnRtnCod = True
 					' The row is marked "5" as soon as it matches, before the body and attachments
 					' are saved.
-					NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("strSelectSW") = "5" '// 受信完了
+					NAAP02.NAAPC1.dtbMailRcvList.Rows(intRecCnt).Item("strSelectSW") = "5" '// 受信完了
 					g_strDenbnNm = strDenbnNm
 					g_strMailSize = strMailSize
 					g_strSendDate = strDate

@@ -16,7 +16,9 @@ Friend Class HanyoRK
 	Dim m_strMailRcvSW As String
 	Dim HanyoRK_Pop As New Pop
     Dim g_bPopConnect As Boolean = False
-	Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
+	Private Sub Sleep(ByVal dwMilliseconds As Integer)
+	    Win32Api.Sleep(dwMilliseconds)
+	End Sub
 
 	<System.Diagnostics.DebuggerNonUserCode()>
 	Public Sub New()
@@ -173,8 +175,8 @@ PRC_EXT:
             ' The total counts selected rows, not server messages, so a selected uid missing from
             ' the server leaves the running count below this total. A DBNull cell makes CStr throw
             ' and stops the run.
-            For intRow = 0 To NAAPC1.dtbMailRcvList.Rows.Count - 1
-                strSelectSW = CStr(NAAPC1.dtbMailRcvList.Rows(intRow).Item("strSelectSW"))
+            For intRow = 0 To NAAP02.NAAPC1.dtbMailRcvList.Rows.Count - 1
+                strSelectSW = CStr(NAAP02.NAAPC1.dtbMailRcvList.Rows(intRow).Item("strSelectSW"))
                 If Not strSelectSW.Equals("0") Then
                     intRetCount = intRetCount + 1
                 End If
@@ -207,15 +209,15 @@ PRC_EXT:
             Dim intRow As Integer : intRow = 0
             Dim strSelectSW As String
             Dim strUidl As String
-            For intRow = 0 To NAAPC1.dtbMailRcvList.Rows.Count - 1
-                strSelectSW = CStr(NAAPC1.dtbMailRcvList.Rows(intRow).Item("strSelectSW"))
-                strUidl = CStr(NAAPC1.dtbMailRcvList.Rows(intRow).Item("strUidl"))
+            For intRow = 0 To NAAP02.NAAPC1.dtbMailRcvList.Rows.Count - 1
+                strSelectSW = CStr(NAAP02.NAAPC1.dtbMailRcvList.Rows(intRow).Item("strSelectSW"))
+                strUidl = CStr(NAAP02.NAAPC1.dtbMailRcvList.Rows(intRow).Item("strUidl"))
                 ' Rows already set to 5 still pass this test, so a uid repeated on the server
                 ' matches the same row again, is counted twice and both copies are deleted.
                 If strPopUidl.Equals(strUidl) And Not strSelectSW.Equals("0") Then
                     boolUidlFound = True
                     ' 選択削除に気づけば、5に更新する
-                    NAAPC1.dtbMailRcvList.Rows(intRow).Item("strSelectSW") = "5"
+                    NAAP02.NAAPC1.dtbMailRcvList.Rows(intRow).Item("strSelectSW") = "5"
                     Exit For
                 End If
             Next

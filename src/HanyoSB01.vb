@@ -6,7 +6,9 @@ Imports Dart
 
 Module HanyoSB01
 
-    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Int32)
+    Private Sub Sleep(ByVal dwMilliseconds As Int32)
+        Win32Api.Sleep(dwMilliseconds)
+    End Sub
 
     Public g_sSmtpServer As String
     Public g_lSmtpPortNo As Integer

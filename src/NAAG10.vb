@@ -48,7 +48,9 @@ Friend Class NAAG10
 
 #Region " Windows フォーム デザイナで生成されたコード "
 
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
+    Private Sub Sleep(ByVal dwMilliseconds As Integer)
+        Win32Api.Sleep(dwMilliseconds)
+    End Sub
     Private Declare Function NIC790_DataConv Lib "NIC790" (ByVal P_Kbun As String, ByVal P_Moto As String, ByVal P_Saki As String, ByVal P_HokenjyaNo As String, ByVal P_DataSbt As String, ByVal P_SrvKbn As String, ByVal P_UseCrSW As String, ByVal P_BaitaiKbn As String, ByVal P_Hantei31Flg As System.Text.StringBuilder, ByVal P_ErrMsg As System.Text.StringBuilder) As Integer
     Private Declare Function NIC790_DataConvK Lib "NIC790" (ByVal P_Moto As String, ByVal P_Saki As String, ByVal P_UserID As String, ByVal P_UserNo As String, ByVal P_DataSbt As String, ByVal P_BaitaiKbn As String, ByVal P_ErrMsg As System.Text.StringBuilder) As Integer
 

@@ -7,7 +7,7 @@ Partial Friend Class NAAG21
     '   機能  : 高額合算（国保データ）解凍・保存      2012/04/01 add start
     '-----------------------------------------------------------------------
     '
-    Private Declare Function NIC790_DataConv Lib "NIC790" (ByVal P_Kbun As String, _
+    Private Function NIC790_DataConv(ByVal P_Kbun As String, _
                                                    ByVal P_Moto As String, _
                                                    ByVal P_Saki As String, _
                                                    ByVal P_HokenjyaNo As String, _
@@ -17,6 +17,8 @@ Partial Friend Class NAAG21
                                                    ByVal P_BaitaiKbn As String, _
                                                    ByVal P_Hantei31Flg As System.Text.StringBuilder, _
                                                    ByVal P_ErrMsg As System.Text.StringBuilder) As Integer
+        Return NIC790.NIC790_DataConv(P_Kbun, P_Moto, P_Saki, P_HokenjyaNo, P_DataSbt, P_SrvKbn, P_UseCrSW, P_BaitaiKbn, P_Hantei31Flg, P_ErrMsg)
+    End Function
     ''' <summary>
     ''' This fills the two data-type columns for archive entries when the form is not opened from
     ''' node R1C3M1.

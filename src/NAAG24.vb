@@ -16,13 +16,23 @@ Friend Class NAAG24
     ''' </summary>
     Private Const STILL_ACTIVE As Integer = 259
     Private strPdfFileName As String
-    Private Declare Function OpenProcess Lib "kernel32" (ByVal dwDesiredAccess As Integer, ByVal bInheritHandle As Integer, ByVal dwProcessId As Integer) As Integer
+    Private Function OpenProcess(ByVal dwDesiredAccess As Integer, ByVal bInheritHandle As Integer, ByVal dwProcessId As Integer) As Integer
+        Return Win32Api.OpenProcess(dwDesiredAccess, bInheritHandle, dwProcessId)
+    End Function
 
-    Private Declare Function GetExitCodeProcess Lib "kernel32" (ByVal hProcess As Integer, ByRef lpExitCode As Integer) As Integer
+    Private Function GetExitCodeProcess(ByVal hProcess As Integer, ByRef lpExitCode As Integer) As Integer
+        Return Win32Api.GetExitCodeProcess(hProcess, lpExitCode)
+    End Function
 
-    Private Declare Function CloseHandle Lib "kernel32" (ByVal hObject As Integer) As Integer
-    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
+    Private Function CloseHandle(ByVal hObject As Integer) As Integer
+        Return Win32Api.CloseHandle(hObject)
+    End Function
+    Private Function FindWindow(ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
+        Return Win32Api.FindWindow(lpClassName, lpWindowName)
+    End Function
+    Private Sub Sleep(ByVal dwMilliseconds As Integer)
+        Win32Api.Sleep(dwMilliseconds)
+    End Sub
 
     ''' <summary>
     ''' Polls the process every 500 ms until its exit code is no longer STILL_ACTIVE. DoEvents keeps

@@ -11,7 +11,9 @@ Friend Class NAAG25
     Public optKinou() As System.Windows.Forms.RadioButton
 
     '要求CSVファイル作成DLL関数
-    Private Declare Function NIC790_DataConv Lib "NIC790" Alias "NIC790_DataConv" (ByVal P_Kbun As String, ByVal P_Moto As String, ByVal P_Saki As String, ByVal P_HokenjyaNo As String, ByVal P_DataSbt As String, ByVal P_SrvKbn As String, ByVal P_UseCrSW As String, ByVal P_BaitaiKbn As String, ByVal P_Hantei31Flg As System.Text.StringBuilder, ByVal P_ErrMsg As System.Text.StringBuilder) As Integer
+    Private Function NIC790_DataConv(ByVal P_Kbun As String, ByVal P_Moto As String, ByVal P_Saki As String, ByVal P_HokenjyaNo As String, ByVal P_DataSbt As String, ByVal P_SrvKbn As String, ByVal P_UseCrSW As String, ByVal P_BaitaiKbn As String, ByVal P_Hantei31Flg As System.Text.StringBuilder, ByVal P_ErrMsg As System.Text.StringBuilder) As Integer
+        Return NIC790.NIC790_DataConv(P_Kbun, P_Moto, P_Saki, P_HokenjyaNo, P_DataSbt, P_SrvKbn, P_UseCrSW, P_BaitaiKbn, P_Hantei31Flg, P_ErrMsg)
+    End Function
 
     Private Sub cmdExitEnd_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExitEnd.Click
         Me.Close()

@@ -709,7 +709,7 @@ ERR_RTN:
                         bOnIdle = False
                         FTP.DisConnect()
 
-                        Call NAA_MessageBoxViewer.ShowDialog("E110", Err.Number, Err.Description)
+                        Call NAA_MessageBoxViewer.ShowDialog("E110", {CStr(Err.Number), Err.Description})
 
                         Call Lsub_LogWrite("ftp.log")
                         Me.Close()

@@ -8,18 +8,24 @@ Imports ADODB
 Public Class NAAGWT
     '伝送通信ソフト更新モジュール
 
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
+    Private Sub Sleep(ByVal dwMilliseconds As Integer)
+        Win32Api.Sleep(dwMilliseconds)
+    End Sub
 
-    Private Declare Function OpenProcess Lib "kernel32" _
-                            (ByVal dwDesiredAccess As Integer, _
+    Private Function OpenProcess(ByVal dwDesiredAccess As Integer, _
                              ByVal bInheritHandle As Integer, _
                              ByVal dwProcessId As Integer) As Integer
+        Return Win32Api.OpenProcess(dwDesiredAccess, bInheritHandle, dwProcessId)
+    End Function
 
-    Private Declare Function GetExitCodeProcess Lib "kernel32" _
-                            (ByVal hProcess As Integer, _
+    Private Function GetExitCodeProcess(ByVal hProcess As Integer, _
                              ByRef lpExitCode As Integer) As Integer
+        Return Win32Api.GetExitCodeProcess(hProcess, lpExitCode)
+    End Function
 
-    Private Declare Function CloseHandle Lib "kernel32" (ByVal hObject As Integer) As Integer
+    Private Function CloseHandle(ByVal hObject As Integer) As Integer
+        Return Win32Api.CloseHandle(hObject)
+    End Function
 
     Private Const PELTANO_UPDATA_DIR As String = "C:\DensoTemp\PELTANO"
     Private Const PELTANO_CNSDAT As String = "\UpDate.dat"

@@ -5,10 +5,6 @@ Partial Module NAAP01
     Public Const NAAP01_MSG_TITLE_CONFIRM As String = "確認"
     Public Const NAAP01_MSG_TITLE_WARNING As String = "警告"
 
-    ''' <summary>
-    ''' Shown with the software name placed in front of this text.
-    ''' </summary>
-    Public Const NAAP01_MSG_NEW_PROGRAM_EXIST As String = "のダウンロード済み更新ファイルが未適用の状態です。" + vbCrLf + "起動しているプログラムを終了してバージョンアップを行いますか？"
     Public Const NAAP01_VERSION_NEW As String = "ご利用のプログラムは最新です。"
     Public Const NAAP01_INSTALLSTART As String = "プログラムのインストールを始めます。今すぐ伝送通信ソフトを終了しますか？"
 #End Region

@@ -10,10 +10,6 @@ Imports System.Windows.Forms
 #Disable Warning IDE1006 ' 命名スタイル
 Partial Module NAAP01
 
-    ''' <summary>
-    ''' Shown after the program name that NAAP01_AppKbn_To_DownloadPath puts in strMsg.
-    ''' </summary>
-    Public Const NAAP01_MSG_NEW_PROGRAM_EXIST As String = "のダウンロード済み更新ファイルが未適用の状態です。" & vbCrLf & "起動しているプログラムを終了してバージョンアップを行いますか？" 'MsgBoxメッセージ
 
 
     ' ユーザーＩＤ
@@ -183,12 +179,6 @@ NAAP01_Update_N9020_ERR:
     End Function
 
 
-    Public Enum fact
-        '処理区分
-        No = 0
-        Check = 1
-        Update = 2
-    End Enum
 
     '######################################################################
     Public Function NAAP01_UpDateProgramInstaller(ByRef enufact As fact) As Object
@@ -272,10 +262,6 @@ NAAP01_Update_N9020_ERR:
 #Enable Warning IDE0017 ' オブジェクトの初期化を簡素化します
         AddHandler listView.SelectedIndexChanged, AddressOf evh.ListView_AddSelectedIndexChanged
     End Sub
-    Private Class ListViewForC
-        Public Sub ListView_AddSelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
-        End Sub
-    End Class
 
     '-----------------------------------------------------------------------------
     ' ListView の最初の項目を選択させる

@@ -8,10 +8,6 @@ Imports NDL20.NDLA01
 
 Partial Module NAAP01
 
-    ''' <summary>
-    ''' The ANSI entry point reads INI text and paths through the system code page.
-    ''' </summary>
-    Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
 
     '------------------------------------------------
     ' マスディスクファイルの１Ｈレコードから

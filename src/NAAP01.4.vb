@@ -24,7 +24,6 @@ Module NAAP01
     Public Const NAA_VERSION As String = "CALTETIX R1.0"
     Public g_strOwnNo As String
     Public g_objADOCn As Object
-    Public g_strTblJoutaiKbn(,,) As String
 
     '===============================================================================
     '   説明：　伝送登録処理Ｍ

@@ -290,7 +290,6 @@ Partial Module NAAP01
     '---------------------------------------------------
     '   バージョン
     '---------------------------------------------------
-    Public Const NAA_VERSION = "XYZ R1.0"          'メニューベース用
 
     '-------------------------------------------------
     '   通信時間関連定数
@@ -328,31 +327,43 @@ Partial Module NAAP01
     '-------------------------------------------------
     '   iniファイル関連用
     '-------------------------------------------------
-    Public Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As System.Text.StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+    Public Function GetPrivateProfileString(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As System.Text.StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+        Return Win32Api.GetPrivateProfileString(lpApplicationName, lpKeyName, lpDefault, lpReturnedString, nSize, lpFileName)
+    End Function
     ''' <summary>
     ''' Returns nDefault when the key is absent.
     ''' </summary>
-    Public Declare Function GetPrivateProfileInt Lib "kernel32" Alias "GetPrivateProfileIntA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
+    Public Function GetPrivateProfileInt(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
+        Return Win32Api.GetPrivateProfileInt(lpApplicationName, lpKeyName, nDefault, lpFileName)
+    End Function
     ''' <summary>
     ''' Passing Nothing as lpKeyName removes the whole section, and Nothing as lpString removes the
     ''' key. A zero return means the write failed.
     ''' </summary>
-    Public Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
+    Public Function WritePrivateProfileString(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
+        Return Win32Api.WritePrivateProfileString(lpApplicationName, lpKeyName, lpString, lpFileName)
+    End Function
     ''' <summary>
     ''' A return value of 32 or less means the launch failed.
     ''' </summary>
-    Public Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Integer, ByRef lpOperation As String, ByRef lpFile As String, ByRef lpParameters As String, ByRef lpDirectory As String, ByVal nShowCmd As Integer) As Integer
+    Public Function ShellExecute(ByVal hwnd As Integer, ByRef lpOperation As String, ByRef lpFile As String, ByRef lpParameters As String, ByRef lpDirectory As String, ByVal nShowCmd As Integer) As Integer
+        Return Win32Api.ShellExecute(hwnd, lpOperation, lpFile, lpParameters, lpDirectory, nShowCmd)
+    End Function
     ''' <summary>
     ''' The call writes into lpReturnedString, so the string must already be at least nSize
     ''' characters long. The result holds key=value entries separated by null characters and ends
     ''' with two nulls.
     ''' </summary>
-    Public Declare Function GetPrivateProfileSection Lib "kernel32" Alias "GetPrivateProfileSectionA" (ByVal lpAppName As String, ByRef lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+    Public Function GetPrivateProfileSection(ByVal lpAppName As String, ByRef lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+        Return Win32Api.GetPrivateProfileSection(lpAppName, lpReturnedString, nSize, lpFileName)
+    End Function
 
     '-------------------------------------------------
     '   Sleep
     '-------------------------------------------------
-    Public Declare Sub Sleep Lib "kernel32" Alias "Sleep" (ByVal dwMilliseconds As Integer)
+    Public Sub Sleep(ByVal dwMilliseconds As Integer)
+        Win32Api.Sleep(dwMilliseconds)
+    End Sub
 
     ''' <summary>
     ''' A single instance is created when the module starts and is shared by every caller.

@@ -1,0 +1,6 @@
+Option Strict Off
+Option Explicit On
+
+Module UpgradeSupport
+    Friend DAODBEngine_definst As New DAO.DBEngine
+End Module

@@ -1,0 +1,2 @@
+-- Stand-in for the NKA01 entry database (DSN N_KEntryDB): PELTANO opens it only to read its path
+-- (DefaultDatabase, OutCsvReadIniH), so it has no tables.

@@ -1,0 +1,2 @@
+-- Stand-in for the NSA01 entry database (DSN N_SEntryDB): PELTANO opens it only to read its path
+-- (DefaultDatabase, OutCsvReadIni), so it has no tables.
