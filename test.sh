@@ -1,0 +1,15 @@
+#!/usr/bin/env bash
+# Builds PELTANO and its tests, starts the local servers, runs the NUnit tests under Mono.
+set -euo pipefail
+cd "$(dirname "$0")"
+./start.sh --no-run
+dotnet build tests/PELTANO.Tests/PELTANO.Tests.vbproj -nologo -v q
+APP=$PWD/tests/PELTANO.Tests/bin/Debug
+for f in NAB01.exe NAC01.exe NAC41.exe NSA01 NKA01; do cp -r "stubs/programs/bin/$f" "$APP/"; done
+cd "$APP"
+export MONO_IOMAP=all
+set +e
+xvfb-run -a mono ~/.nuget/packages/nunit.consolerunner/3.16.3/tools/nunit3-console.exe PELTANO.Tests.dll --noresult "$@"
+rc=$?
+bash ../../../../stubs/servers/servers.sh stop >/dev/null 2>&1
+exit $rc
