@@ -14,7 +14,8 @@ for k in peltano kaa01 nka01 nca01 nsa01 nba01; do
   mkdir -p "/etc/mono/registry/ClassesRoot/$k"
   printf '<values>\n<value name="Version"\ntype="int">16777216</value>\n</values>\n' > "/etc/mono/registry/ClassesRoot/$k/values.xml"
 done
-bash stubs/servers/servers.sh start
+# servers: started once, shared by every run and test on this machine
+bash stubs/servers/servers.sh status | grep -q stopped && bash stubs/servers/servers.sh start
 [ "${1:-}" = "--no-run" ] && exit 0
 cd "$APP"
 export MONO_IOMAP=all

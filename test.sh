@@ -8,8 +8,4 @@ APP=$PWD/tests/PELTANO.Tests/bin/Debug
 for f in NAB01.exe NAC01.exe NAC41.exe NSA01 NKA01; do cp -r "stubs/programs/bin/$f" "$APP/"; done
 cd "$APP"
 export MONO_IOMAP=all
-set +e
-xvfb-run -a mono ~/.nuget/packages/nunit.consolerunner/3.16.3/tools/nunit3-console.exe PELTANO.Tests.dll --noresult "$@"
-rc=$?
-bash ../../../../stubs/servers/servers.sh stop >/dev/null 2>&1
-exit $rc
+exec xvfb-run -a mono ~/.nuget/packages/nunit.consolerunner/3.16.3/tools/nunit3-console.exe PELTANO.Tests.dll --noresult "$@"
