@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
 # Starts PELTANO as a user would: builds it, puts the stand-in programs beside it, seeds the
 # installer's registry values, starts the local SMTP/POP3/FTP servers and runs the program
-# (under Xvfb when there is no display).  usage: ./start.sh [--no-run]
+# (under Xvfb with a window manager when there is no display: the forms refresh on activation).  usage: ./start.sh [--no-run]
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build src/PELTANO.vbproj -nologo -v q
@@ -19,4 +19,4 @@ bash stubs/servers/servers.sh status | grep -q stopped && bash stubs/servers/ser
 [ "${1:-}" = "--no-run" ] && exit 0
 cd "$APP"
 export MONO_IOMAP=all
-if [ -n "${DISPLAY:-}" ]; then exec mono PELTANO.exe; else exec xvfb-run -a mono PELTANO.exe; fi
+if [ -n "${DISPLAY:-}" ]; then exec mono PELTANO.exe; else exec xvfb-run -a sh -c '(openbox >/dev/null 2>&1 &) ; exec mono PELTANO.exe'; fi

@@ -29,4 +29,13 @@ Public Module TestEnv
         NAAP01.g_objADOCn.Open("DSN=N_DensoDB")
     End Sub
 
+    ' NAAG91 の追加と同じ呼び出しでユーザを登録し、Main と同じく g_UserIdTbl を読み直す
+    Public Sub AddUser(ByVal strUserID As String, Optional ByVal strPassword As String = "pass1234")
+        Dim lngErr As Integer, strMsg As String = ""
+        NAAP01.g_lngNAAG91_SW = 1
+        Assert.IsTrue(NAAP01.NAAP01_N2010_UserName_Update(strUserID, strPassword, "", "mail.hoken.01.kokuho", "mail.hoken.01.kokuho",
+            "transmits", "hoken.01.kokuho", "info_hanyos", "hoken.01.kokuho", 0, "", lngErr, strMsg, "1", "1", 15, "0", "25", "110", "0", "127.0.0.1"), strMsg)
+        Assert.IsTrue(NAAP01.NAAP01_N2010_UserID_Get(lngErr, strMsg), strMsg)
+    End Sub
+
 End Module
