@@ -683,11 +683,13 @@ autodatetime_DblClick_err:
       Return (-1)
     End If
 
-    'テンポラリフォルダをクリア
+    'テンポラリフォルダをクリア（空のときのワイルドカード削除エラーは無視する）
+    On Error Resume Next
     fs.DeleteFolder(My.Application.Info.DirectoryPath & "\System\Temp\Zip\*.*", True)
     fs.DeleteFile(My.Application.Info.DirectoryPath & "\System\Temp\Zip\*.*", True)
     fs.DeleteFolder(My.Application.Info.DirectoryPath & "\System\Temp\Conv\*.*", True)
     fs.DeleteFile(My.Application.Info.DirectoryPath & "\System\Temp\Conv\*.*", True)
+    On Error GoTo Err_trap
 
     'ファイルのコピー
     strFilesPath1 = My.Application.Info.DirectoryPath & "\System\Temp\Conv\" & txtDataFile

@@ -646,7 +646,9 @@ ReReadFile:
         End If
 
         ' Zip and Conv are shared work folders. They are emptied of subfolders and files so that
-        ' only the file copied next is packed.
+        ' only the file copied next is packed. A wildcard that matches nothing raises, so errors
+        ' are ignored here.
+        On Error Resume Next
         Call objFS.DeleteFolder(My.Application.Info.DirectoryPath & "\System\Temp\Zip\*.*", True)
 
         Call objFS.DeleteFile(My.Application.Info.DirectoryPath & "\System\Temp\Zip\*.*", True)
@@ -654,6 +656,7 @@ ReReadFile:
         Call objFS.DeleteFolder(My.Application.Info.DirectoryPath & "\System\Temp\Conv\*.*", True)
 
         Call objFS.DeleteFile(My.Application.Info.DirectoryPath & "\System\Temp\Conv\*.*", True)
+        On Error GoTo Err_Proc
 
         '末端添付名（手入力対応）
         strConvFile = My.Application.Info.DirectoryPath & "\System\Temp\Conv\" & txtDataFile
