@@ -24,14 +24,14 @@ Public Class EntryImportTests
         m_Timer.Dispose()
     End Sub
 
-    ' --- J7 取込（S ユーザ）: 出力フォルダのCSVのうちコントロールレコードが合うものだけ一覧する
+    ' --- J7 取込（S ユーザ、起動時と同じ）: 出力フォルダのCSVのうちコントロールレコードが合うものだけ一覧する
     <Test>
     Public Sub Import_SUser_ListsCsvWithOwnControlRecord()
         Dim strDir = StartAs("S00002345678")
         Assert.AreEqual(".\NSA01\OutCsv", strDir)
         WriteCsv(strDir, "SDATA01.csv", CTL_S, "2,A001,100")
         WriteCsv(strDir, "OTHER.csv", CTL_S.Replace("234567", "999999"), "2,A001,100")
-        Using f = OpenNAAG30()
+        Using f = OpenNAAG30(1)
             Assert.AreEqual(1, f.lstListView.Items.Count)
             Assert.AreEqual("SDATA01.csv", f.lstListView.Items(0).SubItems(2).Text)
             Assert.AreEqual("障害者総合支援給付費請求情報", f.lstListView.Items(0).SubItems(6).Text)
@@ -189,8 +189,9 @@ Public Class EntryImportTests
         Return strDir
     End Function
 
-    Private Function OpenNAAG30() As NAAG30
-        NAAP01.intMessageShow = 2
+    ' intShow: 1 = 起動時, 2 = ﾌｧｲﾙ→取込
+    Private Function OpenNAAG30(Optional ByVal intShow As Integer = 2) As NAAG30
+        NAAP01.intMessageShow = intShow
         Dim f As New NAAG30
         f.Show()
         Return f
