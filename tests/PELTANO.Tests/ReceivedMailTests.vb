@@ -1,0 +1,130 @@
+Imports System.IO
+Imports System.Windows.Forms
+
+' J07/J08 Web表示, J21-J24 受信メールの画面。受信メールはメール受信(HanyoRG)と同じく R_Mail に
+' body.txt と添付を置き、NAAP01_DensoTbl_Write_Proc で登録する。
+<TestFixture>
+Public Class ReceivedMailTests
+
+    Private Const PWD As String = "secret12"
+    Private m_Seq As Integer
+    Private m_Msgs As New List(Of String)
+    Private WithEvents m_Timer As New Timer With {.Interval = 100}
+
+    ' 表示されたメッセージボックスを閉じて文言を残す（Mono の MessageBoxForm）
+    Private Sub m_Timer_Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name = "MessageBoxForm" Then
+                m_Msgs.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                f.DialogResult = DialogResult.OK
+            End If
+        Next
+    End Sub
+
+    <SetUp>
+    Public Sub Login()
+        FreshStart()
+        Login("S00003456789")
+        m_Msgs.Clear()
+        m_Timer.Start()
+    End Sub
+
+    <TearDown>
+    Public Sub StopTimer()
+        m_Timer.Stop()
+    End Sub
+
+    ' VB の既定のフォームインスタンス（My.Forms）
+    Private Shared ReadOnly Property F As Object
+        Get
+            Return GetType(NAAP01).Assembly.GetType("PELTANO.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        End Get
+    End Property
+
+    ' NAAGIN と同じセッション情報
+    Private Sub Login(ByVal strUserID As String)
+        NAAP01.g_strUserID = strUserID
+        NAAP01.g_strOwnNo = If("STNABC".Contains(strUserID(0)), strUserID(0) & "000" & Mid(strUserID, 6, 6), Mid(strUserID, 2, 10))
+        NAAP01.g_strOwnNoSeq = Mid(strUserID, 12, 1)
+        NAAP01.g_IsNumUser = "ABC".Contains(strUserID(0))
+        NAAP01.g_strEncPassword = PWD
+        NAAP01.g_strConnInfoChange = "0"
+        NAAP01.g_strConnIpAddr = "127.0.0.1"
+        Dim strMail As String = AppDir & "/System/MailData/" & NAAP01.g_strOwnNo
+        If Directory.Exists(strMail) Then Directory.Delete(strMail, True)
+    End Sub
+
+    Private Function MailDir(ByVal strKakuNo As String) As String
+        Return AppDir & "/System/MailData/" & NAAP01.g_strOwnNo & "/R_Mail/R_" & strKakuNo
+    End Function
+
+    ' センターの返信を受信したときと同じ: body.txt・添付を置き N0010 に登録。管理番号を返す
+    Private Function Receive(ByVal strSubject As String, ByVal strBody As String, ByVal files As Dictionary(Of String, Byte()),
+                             Optional ByVal strContactType As String = "", Optional ByVal strContactInfo As String = "",
+                             Optional ByVal strIFArea As String = "X,Success") As String
+        m_Seq += 1
+        Dim strKakuNo As String = NAAP01.g_strOwnNoSeq & "24001" & m_Seq.ToString("0000")
+        Directory.CreateDirectory(MailDir(strKakuNo) & "/Files")
+        File.WriteAllText(MailDir(strKakuNo) & "/body.txt", strBody)
+        For Each kv In files
+            File.WriteAllBytes(MailDir(strKakuNo) & "/Files/" & kv.Key, kv.Value)
+        Next
+        Dim lngErr As Integer, strMsg As String = ""
+        Assert.AreEqual(0, NAAP01.NAAP01_DensoTbl_Write_Proc(strKakuNo, strSubject, "centre@hoken", "me@hoken", "", Now, strIFArea, "", "", "",
+            strContactType, "", strContactInfo, "", "", "", "", "https://127.0.0.1/info/", "", "", "", "", "", "", "", "", lngErr, strMsg), strMsg)
+        Return strKakuNo
+    End Function
+
+    Private Shared Function Zip(ParamArray names() As String) As Byte()
+        Using ms As New MemoryStream
+            Dim z As Object = Activator.CreateInstance(Reflection.Assembly.Load("System.IO.Compression, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089").GetType("System.IO.Compression.ZipArchive"), ms, 1, True)
+            For Each n In names
+                Using w As New StreamWriter(CType(z.CreateEntry(n).Open(), Stream))
+                    w.Write(If(n.EndsWith(".pdf"), "%PDF-1.4", "1,2,3"))
+                End Using
+            Next
+            z.Dispose()
+            Return ms.ToArray()
+        End Using
+    End Function
+
+    Private Shared Function Aes(ByVal data() As Byte, ByVal strPwd As String) As Byte()
+        Dim strIn As String = Path.GetTempFileName(), strOut As String = strIn & ".aes", s1 As String = "", s2 As String = ""
+        File.WriteAllBytes(strIn, data)
+        NDL050.NDLC050.EncryptProcAES(strIn, strOut, strPwd, s1, s2)
+        Return File.ReadAllBytes(strOut)
+    End Function
+
+    ' 審査結果(61): CSV 2件・xcp・PDF の zip を AES で
+    Private Function Receive61(ByVal strPwd As String) As String
+        Dim strZip = Zip("S000034567/202406/001/S11RESULT01.csv", "S000034567/202406/001/S11RESULT02.csv",
+                         "S000034567/202406/001/S11LIST0000000202406.xcp", "S000034567/202406/001/S11_202406_00001.pdf")
+        Return Receive("transmit result", "審査結果" & vbCrLf & "本文" & vbCrLf, New Dictionary(Of String, Byte()) From {{"R2406.zip.aes", Aes(strZip, strPwd)}})
+    End Function
+
+    ' NAAG00 のボックスを選び、先頭行にフォーカス
+    Private Sub SelectBox(ByVal strNode As String)
+        F.NAAG00.tvTreeView.Nodes.Clear()
+        F.NAAG00.tvTreeView.SelectedNode = F.NAAG00.tvTreeView.Nodes.Add(strNode, strNode)
+        Dim lngErr As Integer, strMsg As String = ""
+        Select Case strNode
+            Case "R1C3M1" : NAAP01.NAAP01_SinsaRcv_View(lngErr, strMsg)
+            Case "R1C4M1" : NAAP01.NAAP01_SinsaPrt_View(lngErr, strMsg)
+            Case "R1C5M1" : NAAP01.NAAP01_RenRcv_View(lngErr, strMsg)
+        End Select
+        F.NAAG00.lstListView.FocusedItem = F.NAAG00.lstListView.Items(0)
+    End Sub
+
+    <Test>
+    Public Sub J07_PasswordChange_OpensPasswordPage()
+        F.NAAG00.mnuChangePassword.PerformClick()
+        Assert.AreEqual("https://127.0.0.1/password/", SHDocVw.InternetExplorer.LastUrl)
+    End Sub
+
+    <Test>
+    Public Sub J08_TekiseiWeb_OpensUrlAddInfoPage()
+        F.NAAG00.mnuInternetExplorer.PerformClick()
+        Assert.AreEqual("https://127.0.0.1/tekisei/", SHDocVw.InternetExplorer.LastUrl)
+    End Sub
+
+End Class
