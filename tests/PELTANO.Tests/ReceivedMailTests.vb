@@ -9,14 +9,16 @@ Public Class ReceivedMailTests
     Private Const PWD As String = "secret12"
     Private m_Seq As Integer
     Private m_Msgs As New List(Of String)
-    Private WithEvents m_Timer As New Timer With {.Interval = 100}
+    Private m_Timer As System.Threading.Timer
 
-    ' 表示されたメッセージボックスを閉じて文言を残す（Mono の MessageBoxForm）
-    Private Sub m_Timer_Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
+    ' 表示されたメッセージボックス（Mono の MessageBoxForm）を OK で閉じ、文言を残す
+    Private Sub CloseMsgBox(ByVal state As Object)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.GetType().Name = "MessageBoxForm" Then
-                m_Msgs.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                f.DialogResult = DialogResult.OK
+            If f.GetType().Name = "MessageBoxForm" AndAlso f.DialogResult = DialogResult.None Then
+                SyncLock m_Msgs
+                    m_Msgs.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                End SyncLock
+                f.BeginInvoke(Sub() f.DialogResult = DialogResult.OK)
             End If
         Next
     End Sub
@@ -26,12 +28,12 @@ Public Class ReceivedMailTests
         FreshStart()
         Login("S00003456789")
         m_Msgs.Clear()
-        m_Timer.Start()
+        m_Timer = New System.Threading.Timer(AddressOf CloseMsgBox, Nothing, 100, 100)
     End Sub
 
     <TearDown>
     Public Sub StopTimer()
-        m_Timer.Stop()
+        m_Timer.Dispose()
     End Sub
 
     ' VB の既定のフォームインスタンス（My.Forms）
@@ -77,7 +79,8 @@ Public Class ReceivedMailTests
 
     Private Shared Function Zip(ParamArray names() As String) As Byte()
         Using ms As New MemoryStream
-            Dim z As Object = Activator.CreateInstance(Reflection.Assembly.Load("System.IO.Compression, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089").GetType("System.IO.Compression.ZipArchive"), ms, 1, True)
+            Dim asm = Reflection.Assembly.Load("System.IO.Compression, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089")
+            Dim z As Object = Activator.CreateInstance(asm.GetType("System.IO.Compression.ZipArchive"), ms, [Enum].ToObject(asm.GetType("System.IO.Compression.ZipArchiveMode"), 1), True)
             For Each n In names
                 Using w As New StreamWriter(CType(z.CreateEntry(n).Open(), Stream))
                     w.Write(If(n.EndsWith(".pdf"), "%PDF-1.4", "1,2,3"))
@@ -104,6 +107,7 @@ Public Class ReceivedMailTests
 
     ' NAAG00 のボックスを選び、先頭行にフォーカス
     Private Sub SelectBox(ByVal strNode As String)
+        Dim h As IntPtr = F.NAAG00.lstListView.Handle
         F.NAAG00.tvTreeView.Nodes.Clear()
         F.NAAG00.tvTreeView.SelectedNode = F.NAAG00.tvTreeView.Nodes.Add(strNode, strNode)
         Dim lngErr As Integer, strMsg As String = ""
@@ -113,6 +117,45 @@ Public Class ReceivedMailTests
             Case "R1C5M1" : NAAP01.NAAP01_RenRcv_View(lngErr, strMsg)
         End Select
         F.NAAG00.lstListView.FocusedItem = F.NAAG00.lstListView.Items(0)
+        Assert.IsNotNull(F.NAAG00.lstListView.FocusedItem)
+        Assert.AreEqual(strNode, F.NAAG00.tvTreeView.SelectedNode.Name)
+    End Sub
+
+    Private Shared Function Field(ByVal strKakuNo As String, ByVal strField As String) As String
+        Dim rs As New ADODB.Recordset
+        rs.Open("SELECT * FROM N0010_DENSOTBL WHERE N0010_KAKUNO='" & strKakuNo & "'", NAAP01.g_objADOCn)
+        Field = CStr(rs.Fields(strField).Value)
+        rs.Close()
+    End Function
+
+    ' 画面のイベント処理を呼び、出たメッセージを返す
+    Private Function Run(ByVal frm As Object, ByVal strHandler As String) As String
+        m_Msgs.Clear()
+        frm.GetType().GetMethod(strHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(frm, {frm, EventArgs.Empty})
+        Application.DoEvents()
+        Return String.Join("|", m_Msgs)
+    End Function
+
+    <Test>
+    Public Sub J22_DecryptRetry_WrongThenRightPassword()
+        Dim strKakuNo = Receive61("other999")
+        Assert.AreEqual("3", Field(strKakuNo, "N0010_ANSERKBN"))
+        ' NAAG00 が NAAG21 を開く前の AES 再復号: 登録パスワードでは復号できず「異常終了」
+        Assert.IsTrue(NAAP01.NAAP01_AesExist_Check(strKakuNo))
+        Assert.IsFalse(NAAP01.NAAP01_Aes_ReDecrypt(strKakuNo, "61"))
+        Assert.AreEqual("6", Field(strKakuNo, "N0010_ANSERKBN"))
+        SelectBox("R1C3M1")
+        Dim frm = F.NAAG02
+        frm.Show()
+        StringAssert.Contains("パスワードが設定されていません", Run(frm, "cmdGoRun_Click"))
+        frm.txtEncPassword.Text = "wrong"
+        StringAssert.Contains("パスワードが違うため", Run(frm, "cmdGoRun_Click"))
+        frm.txtEncPassword.Text = "other999"
+        Assert.AreEqual("", Run(frm, "cmdGoRun_Click"))
+        Assert.AreEqual("3", Field(strKakuNo, "N0010_ANSERKBN"))
+        Assert.AreEqual("202406", Field(strKakuNo, "N0010_SINSAYM"))
+        Assert.IsTrue(File.Exists(MailDir(strKakuNo) & "/Files/R2406.zip"))
+        Assert.IsFalse(File.Exists(MailDir(strKakuNo) & "/Files/R2406.zip.aes"))
     End Sub
 
     <Test>
