@@ -524,18 +524,18 @@ ErrorHandler:
         ' are emptied of earlier subfolders and files first.
         If _optKinou_1.Checked Then
             '20070201
-            FileSystemObject.DeleteFolder(My.Application.Info.DirectoryPath + "\Fix\Work\*.*", True)
-            FileSystemObject.DeleteFile(My.Application.Info.DirectoryPath + "\Fix\Work\*.*", True)
+            If System.IO.Directory.Exists(My.Application.Info.DirectoryPath + "\Fix\Work") AndAlso System.IO.Directory.GetDirectories(My.Application.Info.DirectoryPath + "\Fix\Work").Length > 0 Then FileSystemObject.DeleteFolder(My.Application.Info.DirectoryPath + "\Fix\Work\*.*", True)
+            If System.IO.Directory.Exists(My.Application.Info.DirectoryPath + "\Fix\Work") AndAlso System.IO.Directory.GetFiles(My.Application.Info.DirectoryPath + "\Fix\Work").Length > 0 Then FileSystemObject.DeleteFile(My.Application.Info.DirectoryPath + "\Fix\Work\*.*", True)
         Else
             If _optKinou_2.Checked Then
                 If VB.Left(g_strUserID, 1) = "H" Then
                     ' This is the same folder that option 2 sets for "H" users and that NKC41.exe
                     ' is given.
-                    FileSystemObject.DeleteFile(strNkaExePath & "\List\NAAWK\*.*", True)
+                    If System.IO.Directory.Exists(strNkaExePath & "\List\NAAWK") AndAlso System.IO.Directory.GetFiles(strNkaExePath & "\List\NAAWK").Length > 0 Then FileSystemObject.DeleteFile(strNkaExePath & "\List\NAAWK\*.*", True)
                 Else
                     If VB.Left(g_strUserID, 1) = "S" Or VB.Left(g_strUserID, 1) = "T" Then
-                        FileSystemObject.DeleteFolder(My.Application.Info.DirectoryPath + "\List\出力\*.*", True)
-                        FileSystemObject.DeleteFile(My.Application.Info.DirectoryPath + "\List\出力\*.*", True)
+                        If System.IO.Directory.Exists(My.Application.Info.DirectoryPath + "\List\出力") AndAlso System.IO.Directory.GetDirectories(My.Application.Info.DirectoryPath + "\List\出力").Length > 0 Then FileSystemObject.DeleteFolder(My.Application.Info.DirectoryPath + "\List\出力\*.*", True)
+                        If System.IO.Directory.Exists(My.Application.Info.DirectoryPath + "\List\出力") AndAlso System.IO.Directory.GetFiles(My.Application.Info.DirectoryPath + "\List\出力").Length > 0 Then FileSystemObject.DeleteFile(My.Application.Info.DirectoryPath + "\List\出力\*.*", True)
                     End If
                 End If
             End If
@@ -548,7 +548,7 @@ ErrorHandler:
             ' from there. Non-zip attachments are still copied straight to txtOutFile.
             If _optKinou_0.Checked Then
                 '20070201
-                FileSystemObject.DeleteFile(My.Application.Info.DirectoryPath + "\System\Temp\Conv\*.*", True)
+                If System.IO.Directory.Exists(My.Application.Info.DirectoryPath + "\System\Temp\Conv") AndAlso System.IO.Directory.GetFiles(My.Application.Info.DirectoryPath + "\System\Temp\Conv").Length > 0 Then FileSystemObject.DeleteFile(My.Application.Info.DirectoryPath + "\System\Temp\Conv\*.*", True)
                 '２０１１．０３．０３ start
                 strCsvOut = My.Application.Info.DirectoryPath & "\System\Temp\Conv\"
                 ' Drops the trailing backslash because later code appends "\" & file name. For
@@ -568,7 +568,7 @@ ErrorHandler:
                 If VB.LCase(VB.Right(strFile, 4)) = ".zip" Then 'zipファイル解凍処理
                     ' System\Temp\Zip is the extractor's working folder and is emptied before each
                     ' zip.
-                    FileSystemObject.DeleteFile(My.Application.Info.DirectoryPath + "\System\Temp\Zip\*.*", True)
+                    If System.IO.Directory.Exists(My.Application.Info.DirectoryPath + "\System\Temp\Zip") AndAlso System.IO.Directory.GetFiles(My.Application.Info.DirectoryPath + "\System\Temp\Zip").Length > 0 Then FileSystemObject.DeleteFile(My.Application.Info.DirectoryPath + "\System\Temp\Zip\*.*", True)
                     '20070202
                     iZipError = 0
                     ' Up to four extraction attempts. The counter goes 0, 1, 2, 3 after failures,

@@ -378,7 +378,7 @@ cmdTextDisp_Click_Error:
                 ' The shared temp Zip folder is emptied before every extraction. If the Files
                 ' folder holds several archives, only the last one's contents remain for the
                 ' lists, printing and saving below.
-                Call FSO.DeleteFile(My.Application.Info.DirectoryPath & "\System\Temp\Zip\*.*", True)
+                If System.IO.Directory.Exists(My.Application.Info.DirectoryPath & "\System\Temp\Zip") AndAlso System.IO.Directory.GetFiles(My.Application.Info.DirectoryPath & "\System\Temp\Zip").Length > 0 Then Call FSO.DeleteFile(My.Application.Info.DirectoryPath & "\System\Temp\Zip\*.*", True)
                 lngRet = objPrint.ExtractFileZip(strDir & "\" & strFileName, My.Application.Info.DirectoryPath & "\System\Temp\Zip\", My.Application.Info.DirectoryPath & "\System\Temp\Zip\", 1)
                 ' A nonzero return stops the whole load. Frames 1, 2 and 5 were already hidden
                 ' above, so the form then shows no file list.
@@ -617,7 +617,7 @@ Form_Load_Error:
             ' message appears only when the fourth attempt fails.
             For i = 0 To 3
                 Try
-                    FSO.DeleteFile(My.Application.Info.DirectoryPath & "\System\Temp\Zip\*.*", True)
+                    If System.IO.Directory.Exists(My.Application.Info.DirectoryPath & "\System\Temp\Zip") AndAlso System.IO.Directory.GetFiles(My.Application.Info.DirectoryPath & "\System\Temp\Zip").Length > 0 Then FSO.DeleteFile(My.Application.Info.DirectoryPath & "\System\Temp\Zip\*.*", True)
                     Exit For
                 Catch ex As Exception
                     If i = 3 Then

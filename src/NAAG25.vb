@@ -82,7 +82,7 @@ Friend Class NAAG25
 
                     If _optKinou_0.Checked = True Then
                         'NAAG01から起動し、解凍保存された場合は、空の一時フォルダにエクスポートする
-                        Call objFSO.DeleteFile(My.Application.Info.DirectoryPath & "\" & "System" & "\" & "Temp" & "\" & "Conv" & "\" & "*.*", True)
+                        If System.IO.Directory.Exists(My.Application.Info.DirectoryPath & "\" & "System" & "\" & "Temp" & "\" & "Conv") AndAlso System.IO.Directory.GetFiles(My.Application.Info.DirectoryPath & "\" & "System" & "\" & "Temp" & "\" & "Conv").Length > 0 Then Call objFSO.DeleteFile(My.Application.Info.DirectoryPath & "\" & "System" & "\" & "Temp" & "\" & "Conv" & "\" & "*.*", True)
                         strFromFolder = My.Application.Info.DirectoryPath & "\" & "System" & "\" & "Temp" & "\" & "Conv" & "\"
                         ' The trailing "\" is removed because every later use appends "\" and a
                         ' file name itself.
@@ -99,7 +99,7 @@ Friend Class NAAG25
 
                     If VB.LCase(VB.Right(strFilNamePS, 4)) = ".zip" Then
                         'ファイルの存在するフォルダの初期化
-                        Call objFSO.DeleteFile(My.Application.Info.DirectoryPath & "\" & "System" & "\" & "Temp" & "\" & "Zip" & "\" & "*.*", True)
+                        If System.IO.Directory.Exists(My.Application.Info.DirectoryPath & "\" & "System" & "\" & "Temp" & "\" & "Zip") AndAlso System.IO.Directory.GetFiles(My.Application.Info.DirectoryPath & "\" & "System" & "\" & "Temp" & "\" & "Zip").Length > 0 Then Call objFSO.DeleteFile(My.Application.Info.DirectoryPath & "\" & "System" & "\" & "Temp" & "\" & "Zip" & "\" & "*.*", True)
                         ' strFromFolder is the chosen folder, except for N users coming from
                         ' NAAG01, where it is the emptied Conv folder. The CSV step below reads
                         ' the extracted files from strFromFolder.

@@ -26,6 +26,7 @@ Public Class ReceivedMailTests
     <SetUp>
     Public Sub Login()
         FreshStart()
+        Assert.IsTrue(NAAP01.NAAP01_FileCreate_Proc(0, ""))
         Login("S00003456789")
         m_Msgs.Clear()
         m_Timer = New System.Threading.Timer(AddressOf CloseMsgBox, Nothing, 100, 100)
@@ -156,6 +157,59 @@ Public Class ReceivedMailTests
         Assert.AreEqual("202406", Field(strKakuNo, "N0010_SINSAYM"))
         Assert.IsTrue(File.Exists(MailDir(strKakuNo) & "/Files/R2406.zip"))
         Assert.IsFalse(File.Exists(MailDir(strKakuNo) & "/Files/R2406.zip.aes"))
+    End Sub
+
+    Private Function OpenForm(ByVal strForm As String, ByVal strNode As String) As Object
+        SelectBox(strNode)
+        Dim frm = CallByName(F, strForm, CallType.Get)
+        frm.Show()
+        Return frm
+    End Function
+
+    Private Function NewFolder(ByVal strName As String) As String
+        NewFolder = AppDir & "/Out/" & strName
+        If Directory.Exists(NewFolder) Then Directory.Delete(NewFolder, True)
+        Directory.CreateDirectory(NewFolder)
+    End Function
+
+    ' スタンドインプログラムが受け取った引数（stand-in.log）を待つ
+    Private Shared Function StandInLog(ByVal strLog As String, ByVal strExpected As String) As Boolean
+        For i = 1 To 50
+            If File.Exists(strLog) AndAlso File.ReadAllText(strLog).Contains(strExpected) Then Return True
+            Threading.Thread.Sleep(200)
+        Next
+        Return False
+    End Function
+
+    <Test>
+    Public Sub J23_AttachmentOptions_ExtractConvertPrintKyufuWeb()
+        Dim strKakuNo = Receive61(PWD)
+        Dim frm = OpenForm("NAAG21", "R1C3M1")
+        Assert.AreEqual(4, frm.lstListView.Items.Count)
+        frm._optKinou_0.Checked = True
+        frm.txtOutFile.Text = ""
+        StringAssert.Contains("格納するフォルダが設定されていません", Run(frm, "cmdGoRun_Click"))
+        frm.txtOutFile.Text = NewFolder("Kaitou")
+        StringAssert.Contains("解凍し、出力しました", Run(frm, "cmdGoRun_Click"))
+        FileAssert.Exists(AppDir & "/Out/Kaitou/S11RESULT01.csv")
+        FileAssert.Exists(AppDir & "/Out/Kaitou/S11_202406_00001.pdf")
+        ' 形式変換: Fix\Work に解凍して NAB01.exe、帳票印刷: List\出力 に解凍して NAC41.exe
+        File.Delete(AppDir & "/stand-in.log")
+        For Each opt In {"_optKinou_1", "_optKinou_2"}
+            frm = OpenForm("NAAG21", "R1C3M1")
+            CallByName(frm, opt, CallType.Get).Checked = True
+            Assert.AreEqual("", Run(frm, "cmdGoRun_Click"))
+            FileAssert.Exists(frm.txtOutFile.Text.Replace("\", "/") & "/S11RESULT02.csv")
+            Assert.IsTrue(StandInLog(AppDir & "/stand-in.log", If(opt = "_optKinou_1", "NAB01.exe ", "NAC41.exe ") & frm.txtOutFile.Text), File.ReadAllText(AppDir & "/stand-in.log"))
+        Next
+        frm = OpenForm("NAAG21", "R1C3M1")
+        frm._optKinou_3.Checked = True
+        StringAssert.Contains("解凍し、出力しました", Run(frm, "cmdGoRun_Click"))
+        FileAssert.Exists(frm.txtOutFile.Text.Replace("\", "/") & "/S000034567/202406/001/S11RESULT01.csv")
+        frm = OpenForm("NAAG21", "R1C3M1")
+        frm._optKinou_4.Checked = True
+        Assert.AreEqual("", Run(frm, "cmdGoRun_Click"))
+        Assert.AreEqual("https://127.0.0.1/info/", SHDocVw.InternetExplorer.LastUrl)
     End Sub
 
     <Test>
