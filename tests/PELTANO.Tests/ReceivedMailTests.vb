@@ -212,6 +212,41 @@ Public Class ReceivedMailTests
         Assert.AreEqual("https://127.0.0.1/info/", SHDocVw.InternetExplorer.LastUrl)
     End Sub
 
+    ' 審査印刷情報(81): PDF・xcp・送付状 xml の zip を AES で
+    Private Function Receive81() As String
+        Return Receive("transmit contact", "審査印刷情報" & vbCrLf, New Dictionary(Of String, Byte()) From {
+            {"P2406.zip.aes", Aes(Zip("S11_202406_00001.pdf", "S11LIST0000000202406.xcp", "S11COVER.xml"), PWD)}}, "1", "8")
+    End Function
+
+    <Test>
+    Public Sub J24_PrintInfo_SavePdfOpenPdfAndPrintXcp()
+        Dim strKakuNo = Receive81()
+        Assert.AreEqual("81", Field(strKakuNo, "N0010_DENBNSBT"))
+        Dim frm = OpenForm("NAAG24", "R1C4M1")
+        frm._optKinou_0.Checked = True
+        frm.txtOutFile.Text = NewFolder("Insatsu")
+        StringAssert.Contains("指定されたフォルダに出力しました", Run(frm, "cmdSave_Click"))
+        FileAssert.Exists(AppDir & "/Out/Insatsu/S1100001.pdf")
+        ' PDF のダブルクリック: ShellExecute が関連付け（xdg-open）に渡す
+        Dim strBin = NewFolder("bin")
+        File.WriteAllText(strBin & "/xdg-open", "#!/bin/sh" & vbLf & "echo ""$1"" > " & strBin & "/opened" & vbLf)
+        Process.Start("chmod", "+x " & strBin & "/xdg-open").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", strBin & ":" & Environment.GetEnvironmentVariable("PATH"))
+        frm.lstListViewPdfAddFil.FocusedItem = frm.lstListViewPdfAddFil.Items(0)
+        Run(frm, "lstListViewPdfAddFil_DoubleClick")
+        Assert.IsTrue(StandInLog(strBin & "/opened", "S11_202406_00001.pdf"))
+        frm.Close()
+        ' 国保(H)ユーザは xcp を PCPP01 で印刷
+        Login("H00001234567")
+        strKakuNo = Receive81()
+        frm = OpenForm("NAAG24", "R1C4M1")
+        frm._optKinou_1.Checked = True
+        frm.lstListViewAddFil.Items(0).Selected = True
+        StringAssert.Contains("正常に印刷しました", Run(frm, "cmdSave_Click"))
+        StringAssert.Contains("S11LIST0000000202406.xcp", File.ReadAllText(AppDir & "/System/Spool/print.log"))
+        frm.Close()
+    End Sub
+
     <Test>
     Public Sub J07_PasswordChange_OpensPasswordPage()
         F.NAAG00.mnuChangePassword.PerformClick()
