@@ -113,6 +113,7 @@ Public Class ReceivedMailTests
         F.NAAG00.tvTreeView.SelectedNode = F.NAAG00.tvTreeView.Nodes.Add(strNode, strNode)
         Dim lngErr As Integer, strMsg As String = ""
         Select Case strNode
+            Case "R1C1M2" : NAAP01.NAAP01_SendAns_View(lngErr, strMsg)
             Case "R1C3M1" : NAAP01.NAAP01_SinsaRcv_View(lngErr, strMsg)
             Case "R1C4M1" : NAAP01.NAAP01_SinsaPrt_View(lngErr, strMsg)
             Case "R1C5M1" : NAAP01.NAAP01_RenRcv_View(lngErr, strMsg)
@@ -244,6 +245,61 @@ Public Class ReceivedMailTests
         frm.lstListViewAddFil.Items(0).Selected = True
         StringAssert.Contains("正常に印刷しました", Run(frm, "cmdSave_Click"))
         StringAssert.Contains("S11LIST0000000202406.xcp", File.ReadAllText(AppDir & "/System/Spool/print.log"))
+        frm.Close()
+    End Sub
+
+    ' 送信済みデータメール(21): NAAG10 の登録と同じく N0010/N0005 と S_Mail
+    Private Function Sent() As String
+        m_Seq += 1
+        Dim t As New NAAP01.N0010MAILTBL
+        t.strTblKakuNo = NAAP01.g_strOwnNoSeq & "24001" & m_Seq.ToString("0000")
+        t.strTblSeirNo = t.strTblKakuNo : t.strTblDenbnSbt = "21" : t.strTblAnserKbn = "2" : t.dteTblSrDate = Now
+        t.strTblSubject = "Transmit DataSend" : t.strTblTextSubject = "データ送信" : t.strTblText = "送信本文" : t.lngTblFileNum = 1
+        Dim strDir = AppDir & "/System/MailData/" & NAAP01.g_strOwnNo & "/S_Mail/S_" & t.strTblKakuNo
+        Directory.CreateDirectory(strDir & "/WorkFiles")
+        File.WriteAllBytes(strDir & "/WorkFiles/S11DATA.zip", Zip("S11DATA.csv"))
+        Dim lngErr As Integer, strMsg As String = ""
+        Assert.IsTrue(NAAP01.NAAP01_DensoTbl_Add(t, lngErr, strMsg), strMsg)
+        Return t.strTblKakuNo
+    End Function
+
+    <Test>
+    Public Sub J21_SentMailDetails_HistoryErrorsCsvErrWebInfoAttachments()
+        Dim strSent = Sent()
+        ' 登録通知（様式エラーあり）: CsvErr.txt と TransmitInfo.txt 付き
+        Dim strReply = Receive("transmit regist", "登録通知" & vbCrLf & "様式エラーがあります。" & vbCrLf, New Dictionary(Of String, Byte()) From {
+            {"CsvErr.txt", Text.Encoding.GetEncoding(932).GetBytes("S11DATA.csv,3,5,E001,日付の形式が誤っています" & vbCrLf & "S11DATA.csv,4,2,E002,必須項目がありません" & vbCrLf)},
+            {"TransmitInfo.txt", Text.Encoding.GetEncoding(932).GetBytes("<TransmitInfo><Count>2</Count></TransmitInfo>")}}, , , "0000000000" & strSent & ",Success,,,Error")
+        Assert.AreEqual("5", Field(strReply, "N0010_ANSERKBN"))
+        Dim frm = OpenForm("NAAG01", "R1C1M2")
+        Assert.AreEqual(2, frm.lstListView.Items.Count)
+        StringAssert.Contains("送信本文", frm.txtText.Text)
+        ' 返信の行を選ぶと本文・拡張情報が替わる
+        For Each it As ListViewItem In frm.lstListView.Items
+            If it.SubItems(6).Text = strReply Then frm.lstListView.FocusedItem = it : it.Selected = True
+        Next
+        Run(frm, "lstListView_Click")
+        StringAssert.Contains("様式エラーがあります", frm.txtText.Text)
+        Assert.AreEqual(2, frm.lstListViewAddFil.Items.Count)
+        Dim g22 = F.NAAG22
+        g22.Show()
+        Assert.AreEqual(2, g22.lstListView.Items.Count)
+        Assert.AreEqual("E001", g22.lstListView.Items(0).SubItems(4).Text)
+        g22.Close()
+        Dim g23 = F.NAAG23
+        g23.Show()
+        StringAssert.Contains("<Count>2</Count>", File.ReadAllText(AppDir & "/System/Temp/Xml/Web様式情報.XML", Text.Encoding.GetEncoding(932)))
+        g23.Close()
+        ' 添付確認（NAAG25）: 保存先なしはメッセージ、指定すれば添付をコピー
+        NAAP01.g_strFormObjectName = "NAAG01"
+        Dim g25 = F.NAAG25
+        g25.Show()
+        g25._optKinou_0.Checked = True
+        g25.txtOutFile.Text = ""
+        StringAssert.Contains("格納するフォルダが設定されていません", Run(g25, "cmdGoRun_Click"))
+        g25.txtOutFile.Text = NewFolder("Tenpu")
+        StringAssert.Contains("指定されたフォルダに出力しました", Run(g25, "cmdGoRun_Click"))
+        FileAssert.Exists(AppDir & "/Out/Tenpu/CsvErr.txt")
         frm.Close()
     End Sub
 
