@@ -9,8 +9,18 @@ Module NAAP00
 	'ログID
 	Public Const NAAP003 As String = "NAAP003"
 
-	'データ種別（請求書・文書のバイナリファイル .xcp/.pdf）
-	Public Const NAA_DEN_DATASBT_BIN As String = "BIN"
+	'データ種別（請求書・文書のバイナリファイル .xcp/.pdf）: g_strFileName に控えた文書区分（ファイル名の先頭3桁）。
+	'受信時(NAAP01_DensoTbl_Write_Proc)・NAAG02 の復号と同じ値
+	Public ReadOnly Property NAA_DEN_DATASBT_BIN As String
+		Get
+			If g_strFileName IsNot Nothing Then
+				For Each strName As String In g_strFileName
+					If strName <> "" Then Return strName
+				Next
+			End If
+			Return ""
+		End Get
+	End Property
 
 	'回答区分
 	Public Const NAA_DEN_ANSERKBN_KANRYOU_3 As String = "3"    '正常終了

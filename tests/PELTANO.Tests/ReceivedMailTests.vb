@@ -158,10 +158,19 @@ Public Class ReceivedMailTests
         Assert.AreEqual("202406", Field(strKakuNo, "N0010_SINSAYM"))
         Assert.IsTrue(File.Exists(MailDir(strKakuNo) & "/Files/R2406.zip"))
         Assert.IsFalse(File.Exists(MailDir(strKakuNo) & "/Files/R2406.zip.aes"))
+        ' 審査印刷情報(81)を別パスワードで受け、登録パスワードを直してから開く: AES 再復号で正常
+        NAAP01.g_strEncPassword = "other999"
+        strKakuNo = Receive81()
+        Assert.AreEqual("6", Field(strKakuNo, "N0010_ANSERKBN"))
+        NAAP01.g_strEncPassword = PWD
+        Assert.IsTrue(NAAP01.NAAP01_Aes_ReDecrypt(strKakuNo, "81"))
+        Assert.AreEqual("3", Field(strKakuNo, "N0010_ANSERKBN"))
+        Assert.AreEqual("S11", Field(strKakuNo, "N0010_DATASBT"))
     End Sub
 
     Private Function OpenForm(ByVal strForm As String, ByVal strNode As String) As Object
         SelectBox(strNode)
+        CallByName(F, strForm, CallType.Get).Dispose()     ' NAAG00 と同じく毎回新しいインスタンス
         Dim frm = CallByName(F, strForm, CallType.Get)
         frm.Show()
         Return frm
@@ -301,6 +310,35 @@ Public Class ReceivedMailTests
         StringAssert.Contains("指定されたフォルダに出力しました", Run(g25, "cmdGoRun_Click"))
         FileAssert.Exists(AppDir & "/Out/Tenpu/CsvErr.txt")
         frm.Close()
+    End Sub
+
+    <Test>
+    Public Sub J23_NumberUser_Encs01DecryptAndOutputFlag()
+        Login("A00001234567")
+        ' ENCS01 の鍵（データ種別 = ユーザID の末尾を 0 に）と、その鍵で暗号化した zip
+        Directory.CreateDirectory(AppDir & "/System/Key")
+        File.WriteAllText(AppDir & "/System/Key/A00001234560.key", "key-A0")
+        Dim salt(15) As Byte, iv(15) As Byte, inner() As Byte = Zip("5J1KEKKA.csv")
+        Dim enc() As Byte
+        Using kdf As New Security.Cryptography.Rfc2898DeriveBytes("key-A0", salt, 10000), a = Security.Cryptography.Aes.Create()
+            enc = a.CreateEncryptor(kdf.GetBytes(32), iv).TransformFinalBlock(inner, 0, inner.Length)
+        End Using
+        Dim strTmp = Path.GetTempFileName()
+        File.WriteAllBytes(strTmp, salt.Concat(iv).Concat(enc).ToArray())
+        Dim strWrap = Path.GetTempFileName() & ".zip", s1 = "", s2 = ""
+        Dim z As New NDL020.NDLC020
+        File.Copy(strTmp, Path.GetDirectoryName(strTmp) & "/5J1KEKKA.zip", True)
+        z.ArchivePackFilesZip(Path.GetDirectoryName(strTmp) & "/5J1KEKKA.zip", strWrap, "", 0)
+        Dim strKakuNo = Receive("transmit result", "審査結果" & vbCrLf, New Dictionary(Of String, Byte()) From {{"R2406.zip.aes", Aes(File.ReadAllBytes(strWrap), PWD)}})
+        Dim frm = OpenForm("NAAG21", "R1C3M1")
+        frm._optKinou_0.Checked = True
+        frm.txtOutFile.Text = NewFolder("Kojin")
+        Assert.AreEqual(strKakuNo, frm.txtKakuNo.Text)
+        StringAssert.Contains("復号化し、出力しました", Run(frm, "cmdGoRun_Click"))
+        FileAssert.Exists(AppDir & "/Out/Kojin/5J1KEKKA.csv")
+        FileAssert.DoesNotExist(AppDir & "/Out/Kojin/5J1KEKKA.zip")
+        Assert.AreEqual("1", Field(strKakuNo, "N0010_YOBI2"))
+        Assert.AreEqual(0, Directory.GetFiles(MailDir(strKakuNo) & "/Files").Length)
     End Sub
 
     <Test>
