@@ -106,8 +106,8 @@ Partial Module NAAP01
             strFile = Dir()
         Loop
 
-        ' g_strTblJoutaiKbn is declared here without bounds. It must already be sized to at least
-        ' (2, 3, 2) before this call; otherwise the error handler of Main ends the program.
+        ' g_strTblJoutaiKbn is allocated as (2, 3, 2) where it is declared (NAAP01.vb), which is
+        ' what this call fills.
         NAAP01_JoutaiKbn_Set()
 
         ' Which DSN g_objADOCn holds decides which database the helpers touch.
