@@ -140,11 +140,11 @@ Friend Class NAAG30
       ''1件選択
       Call cmdMakeMail.Select()
 
-      ' When the list is empty and intMessageShow is 1, the form disposes itself during Load. The
-      ' flag is reset so this happens only once.
+      ' When the list is empty and intMessageShow is 1, the form ends itself through DialogResult
+      ' (Dispose during Load fails the caller's ShowDialog). The flag is reset so this happens once.
       If lstListView.Items.Count = 0 And intMessageShow = 1 Then
         intMessageShow = 0
-        Call Dispose()
+        DialogResult = DialogResult.Cancel
       End If
 
     End If
