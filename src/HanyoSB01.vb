@@ -95,7 +95,7 @@ ErrorHandler:
         ' Each retry loop makes up to g_lRetry + 1 attempts, sleeping g_lRetrySleep ms after each
         ' failed one. With g_lRetry = 2 that is three tries and up to three sleeps.
         For lRtry = 0 To g_lRetry
-            FileOpen(fp, sConFolder & "\subject.txt", OpenMode.Input)
+            FileOpen(fp, sConFolder & "\Subject.txt", OpenMode.Input)
             If (Err.Number = 0) Then
                 Exit For
             End If

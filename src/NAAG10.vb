@@ -51,7 +51,9 @@ Friend Class NAAG10
     Private Sub Sleep(ByVal dwMilliseconds As Integer)
         Win32Api.Sleep(dwMilliseconds)
     End Sub
-    Private Declare Function NIC790_DataConv Lib "NIC790" (ByVal P_Kbun As String, ByVal P_Moto As String, ByVal P_Saki As String, ByVal P_HokenjyaNo As String, ByVal P_DataSbt As String, ByVal P_SrvKbn As String, ByVal P_UseCrSW As String, ByVal P_BaitaiKbn As String, ByVal P_Hantei31Flg As System.Text.StringBuilder, ByVal P_ErrMsg As System.Text.StringBuilder) As Integer
+    Private Function NIC790_DataConv(ByVal P_Kbun As String, ByVal P_Moto As String, ByVal P_Saki As String, ByVal P_HokenjyaNo As String, ByVal P_DataSbt As String, ByVal P_SrvKbn As String, ByVal P_UseCrSW As String, ByVal P_BaitaiKbn As String, ByVal P_Hantei31Flg As System.Text.StringBuilder, ByVal P_ErrMsg As System.Text.StringBuilder) As Integer
+        Return NIC790.NIC790_DataConv(P_Kbun, P_Moto, P_Saki, P_HokenjyaNo, P_DataSbt, P_SrvKbn, P_UseCrSW, P_BaitaiKbn, P_Hantei31Flg, P_ErrMsg)
+    End Function
     Private Declare Function NIC790_DataConvK Lib "NIC790" (ByVal P_Moto As String, ByVal P_Saki As String, ByVal P_UserID As String, ByVal P_UserNo As String, ByVal P_DataSbt As String, ByVal P_BaitaiKbn As String, ByVal P_ErrMsg As System.Text.StringBuilder) As Integer
 
 #End Region
@@ -350,7 +352,7 @@ ErrorHandler:
 			' A cancelled dialog leaves FileName empty.
 			If Len(.FileName) = 0 Then Exit Sub
 			
-			wFilePATH = Trim(.FileName)
+			wFilePATH = Trim(.FileName).Replace("/", "\")
 		End With 
 		
 		If wFilePATH = vbNullString Then Exit Sub
@@ -632,7 +634,7 @@ ErrorHandler:
                 Exit Sub
             End If
 
-            wFilePATH = Trim(.FileName)
+            wFilePATH = Trim(.FileName).Replace("/", "\")
 
         End With
 
@@ -815,7 +817,7 @@ ErrorHandler:
                 Exit Sub
             End If
 
-            wFilePATH = Trim(.FileName)
+            wFilePATH = Trim(.FileName).Replace("/", "\")
 
         End With
 
@@ -1131,9 +1133,9 @@ ErrorHandler:
             End If
 
             ' FileName is the first selected path. The full list comes from FileNames.
-            wFilePATH = Trim(.FileName)
+            wFilePATH = Trim(.FileName).Replace("/", "\")
             strFileName = .SafeFileNames
-            strFilePathList = .FileNames
+            strFilePathList = Array.ConvertAll(.FileNames, Function(f) f.Replace("/", "\"))
 
         End With
 
@@ -1291,7 +1293,7 @@ ErrorHandler:
                 Me.Enabled = True
                 Exit Sub
             End If
-            wFilePATH = Trim(.FileName)
+            wFilePATH = Trim(.FileName).Replace("/", "\")
 
         End With
 
@@ -1405,6 +1407,315 @@ ErrorHandler:
 
         Me.Enabled = True
 
+
+    End Sub
+
+    '************************************************************************************************
+    '　機能　　：　登録処理
+    '
+    '　備考　　：登録ボタンが押された時の処理
+    '　　　　　　S_Mail\S_<整理番号> にメールを作成し、送信待ちに登録する
+    '************************************************************************************************
+    Private Sub cmdGoRun_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdGoRun.Click
+
+        Dim fs As New Scripting.FileSystemObject
+        Dim objYobi As Object
+        Dim objEncrypt As NDL020.NDLC020 = New NDL020.NDLC020
+        Dim TblData As NAAP01.N0010MAILTBL = Nothing
+        Dim lngRow As Integer
+        Dim strDenbnSbt As String
+        Dim strDataSbt As String = ""
+        Dim strFilePath() As String = Nothing       '添付ファイル（フルパス）
+        Dim strSendFile() As String = Nothing       '送信するファイル名
+        Dim blnTest As Boolean                      'テスト送信
+        Dim blnConv As Boolean                      '固定長形式からＣＳＶ形式への変換
+        Dim strPath As String = ""
+        Dim strFilesDirName As String
+        Dim strWorkFilesDirName As String
+        Dim strConvDir As String
+        Dim strZipDir As String
+        Dim strZipFile As String
+        Dim strWorkFilesPath As String
+        Dim strcrypErr As String = ""
+        Dim strMessage As String
+        Dim lngErrCode As Integer
+        Dim strErrMsg As String = ""
+        Dim lngRet As Integer
+        Dim datNow As Date
+        Dim i As Integer
+        Dim StrErr As New System.Text.StringBuilder(1024)
+        Dim StrErr31 As New System.Text.StringBuilder(1)
+
+        On Error GoTo ErrorHandler
+
+        If cmbDembnSbtNm.Items.Count = 0 Then Exit Sub
+
+        ' Row index is the combo index plus one, as in the other handlers.
+        lngRow = CInt(cmbDembnSbtNm.SelectedIndex) + 1
+        strDenbnSbt = m_StrDenbSbt(lngRow, 1)
+
+        If m_StrDenbSbt(lngRow, 6) = "1" Then
+            'データ送信電文
+            If Strings.Left(NAAP01.g_strUserID, 1) = "N" Then
+                ' The special-collection file is fixed-length and is sent as CSV.
+                strFilePath = New String() {txtDataFileT.Text}
+                strSendFile = New String() {txtConvCsvFileT.Text}
+                strDataSbt = txtDataSbtT.Text
+                blnConv = True
+            ElseIf Not IsNothing(strFilePathList) AndAlso strFilePathList.Length > 0 Then
+                ' g14 files keep their own names.
+                strFilePath = strFilePathList
+                ReDim strSendFile(strFilePathList.Length - 1)
+                For i = 0 To strFilePathList.Length - 1
+                    strSendFile(i) = Mid$(strFilePathList(i), InStrRev(strFilePathList(i), "\") + 1)
+                Next
+                strDataSbt = txtDataSbt.Text
+            Else
+                strFilePath = New String() {txtDataFile.Text}
+                strSendFile = New String() {txtConvCsvFile.Text}
+                strDataSbt = txtDataSbt.Text
+                blnConv = (m_lngInputConvSW = 1)
+            End If
+
+            If strFilePath(0) = vbNullString Then
+                MsgBox("送信するファイルが指定されていません。" & vbNewLine & vbNewLine & _
+                       "ファイルを指定して下さい。", MsgBoxStyle.Exclamation, Me.Text)
+                Exit Sub
+            End If
+
+            ' Type "25", and テスト for A users (sent as "26"), send a test mail.
+            If strDenbnSbt = NAA_DEN_DATASEND_TST Then
+                blnTest = True
+            ElseIf Strings.Left(NAAP01.g_strUserID, 1) = "A" AndAlso RadiosinfoDes_test.Checked Then
+                strDenbnSbt = NAA_DEN_DATASEND_TEST
+                blnTest = True
+            End If
+
+            'データ種別が誤っている場合の確認メッセージ
+            If strDataSbt = "???" Then
+                If MsgBox("データ種別が誤っています。" & vbNewLine & vbNewLine & _
+                          "登録してよろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, Me.Text) <> MsgBoxResult.Yes Then
+                    Exit Sub
+                End If
+            End If
+        Else
+            '送信連絡電文
+            If lstTempFile.Items.Count > Val(m_StrDenbSbt(lngRow, 8)) Then
+                strMessage = "メールに添付するファイル数が上限を超えています。" & vbNewLine & _
+                             "ファイル添付可能数は、" & m_StrDenbSbt(lngRow, 8) & "ファイルです。"
+                MsgBox(strMessage, MsgBoxStyle.Exclamation, Me.Text)
+                Exit Sub
+            End If
+            ReDim strFilePath(lstTempFile.Items.Count - 1)
+            ReDim strSendFile(lstTempFile.Items.Count - 1)
+            For i = 0 To lstTempFile.Items.Count - 1
+                strFilePath(i) = lstTempFile.Items.Item(i)
+                strSendFile(i) = Mid$(strFilePath(i), InStrRev(strFilePath(i), "\") + 1)
+            Next
+        End If
+
+        'ファイル存在・サイズチェック
+        For i = 0 To UBound(strFilePath)
+            If Not System.IO.File.Exists(strFilePath(i)) Then
+                MsgBox("指定されたファイルが存在しません。" & vbNewLine & "正しいファイルを選択してください。" & vbNewLine & vbNewLine & _
+                       strSendFile(i), MsgBoxStyle.Exclamation, Me.Text)
+                Exit Sub
+            End If
+            If FileLen(strFilePath(i)) = 0 Then
+                MsgBox("０バイトのファイルは添付できません。", MsgBoxStyle.Exclamation, Me.Text)
+                Exit Sub
+            End If
+        Next
+
+        datNow = Now
+
+        'フォルダ名の作成
+        strPath = My.Application.Info.DirectoryPath & "\System\MailData\" & g_strOwnNo & "\S_Mail\S_" & txtSeirNo.Text
+        strFilesDirName = strPath & "\Files\"
+        strWorkFilesDirName = strPath & "\WorkFiles\"
+        strConvDir = My.Application.Info.DirectoryPath & "\System\Temp\Conv\"
+        strZipDir = My.Application.Info.DirectoryPath & "\System\Temp\Zip\"
+
+        ' A folder for this number means it is already used. The program ends, as in NAAG11.
+        If System.IO.Directory.Exists(strPath) Then
+            MsgBox("すでに同一整理番号のフォルダが存在します。" & vbNewLine & vbNewLine & _
+                   "データベースとの整合性のため、伝送通信ソフトを終了します。", MsgBoxStyle.Critical, Me.Text)
+            End
+        End If
+
+        'フォルダ作成（\S_Mail\S_<整理番号>\Files, WorkFiles とテンポラリフォルダ）
+        If Not (MakeSureDirectoryPathExists(strFilesDirName) AndAlso MakeSureDirectoryPathExists(strWorkFilesDirName) AndAlso _
+                MakeSureDirectoryPathExists(strConvDir) AndAlso MakeSureDirectoryPathExists(strZipDir)) Then
+            MsgBox("フォルダ作成関数(MakeSureDirectoryPathExists)でエラーが発生しました。" & vbNewLine & vbNewLine & _
+                   " Reason=" & strPath & "フォルダが作成できません。", MsgBoxStyle.Critical, Me.Text)
+            GoTo RegistCancel
+        End If
+
+        'テンポラリフォルダをクリア
+        If Not (NAAP01_FileDeleteAll(strConvDir, lngErrCode, strErrMsg) AndAlso NAAP01_FileDeleteAll(strZipDir, lngErrCode, strErrMsg)) Then
+            MsgBox("テンポラリフォルダのファイルが削除できません。" & vbNewLine & vbNewLine & _
+                   " Code=" & lngErrCode & vbNewLine & " Reason=" & strErrMsg, MsgBoxStyle.Critical, Me.Text)
+            GoTo RegistCancel
+        End If
+
+        '送信するファイル名でテンポラリフォルダへ（テスト・固定長は変換して）
+        For i = 0 To UBound(strFilePath)
+            If blnTest Then
+                lngRet = TestDataSendCsvCconvert(strFilePath(i), strConvDir & strSendFile(i))
+                If lngRet <> 0 Then
+                    MsgBox("指定ファイル(" & strSendFile(i) & ")はテスト送信できません。" & vbNewLine & vbNewLine & _
+                           IIf(lngRet = 1, "コントロールレコードの項目数に誤りがあります。", "ファイルの変換でエラーが発生しました。"), MsgBoxStyle.Exclamation, Me.Text)
+                    GoTo RegistCancel
+                End If
+            ElseIf blnConv Then
+                lngRet = NIC790_DataConv("1", strFilePath(i), strConvDir & strSendFile(i), Mid(NAAP01.g_strUserID, 6, 6), Strings.Left(strDataSbt, 3), "1", CStr(g_lngCrSW), "1", StrErr31, StrErr)
+                If lngRet <> 0 Then
+                    MsgBox(StrErr.ToString() & vbNewLine & vbNewLine & "エラーのためメールを作成できません。", MsgBoxStyle.Exclamation, Me.Text)
+                    GoTo RegistCancel
+                End If
+            Else
+                fs.CopyFile(strFilePath(i), strConvDir & strSendFile(i), True)
+            End If
+        Next
+
+        ' ファイル圧縮: a data mail's zip takes the send name, a contact mail's the number. A
+        ' number user's zip is sent as it is.
+        If m_StrDenbSbt(lngRow, 6) = "1" Then
+            strZipFile = System.IO.Path.GetFileNameWithoutExtension(strSendFile(0)) & ".zip"
+        Else
+            strZipFile = txtSeirNo.Text & ".zip"
+        End If
+        strWorkFilesPath = strWorkFilesDirName & strZipFile
+
+        If UBound(strFilePath) >= 0 Then
+            If LCase(strSendFile(0)) Like "*.zip" Then
+                fs.CopyFile(strConvDir & strSendFile(0), strWorkFilesPath, True)
+            Else
+                lngRet = objEncrypt.ArchivePackFilesZip(strConvDir & "*.*", strWorkFilesPath, strZipDir, 0)
+                If lngRet <> 0 Then
+                    MsgBox("ファイル圧縮ＤＬＬ(NDL020.DLL)でエラーが発生しました。" & vbNewLine & _
+                           " Reason=" & objEncrypt.OutPut, MsgBoxStyle.Exclamation, Me.Text)
+                    GoTo RegistCancel
+                End If
+            End If
+
+            '圧縮後ファイルサイズ上限チェック（0は上限なし）
+            If Val(m_StrDenbSbt(lngRow, 9)) <> 0 AndAlso FileLen(strWorkFilesPath) > Val(m_StrDenbSbt(lngRow, 9)) Then
+                MsgBox("添付ファイルの圧縮後のサイズが上限を超えています。" & vbNewLine & _
+                       "圧縮後の最大サイズは、" & m_StrDenbSbt(lngRow, 9) & "ﾊﾞｲﾄまでです。" & vbNewLine & vbNewLine & _
+                       "再度、添付ファイルの指定を行ってください。", MsgBoxStyle.Exclamation, Me.Text)
+                GoTo RegistCancel
+            End If
+
+            '暗号化処理（Files へ送信するファイルを置く）
+            If g_lngEncSW = 1 Then
+                If EncryptProc(strWorkFilesPath, strFilesDirName & strZipFile, g_strEncPassword, strcrypErr) <> 0 Then
+                    MsgBox("暗号化ＤＬＬ(" & IIf(g_strAESFlag = "1", "NDL050", "NDL040") & ".DLL)でエラーが発生しました。" & vbNewLine & _
+                           " Reason=" & strcrypErr, MsgBoxStyle.Exclamation, Me.Text)
+                    GoTo RegistCancel
+                End If
+            Else
+                fs.CopyFile(strWorkFilesPath, strFilesDirName & strZipFile, True)
+            End If
+        End If
+
+        'Subject/from/to/date/headerad/body 設定
+        objYobi = fs.CreateTextFile(strPath & "\Subject.txt", True, False)
+        objYobi.WriteLine(m_StrDenbSbt(lngRow, 3))
+        objYobi.Close()
+        objYobi = fs.CreateTextFile(strPath & "\from.txt", True, False)
+        objYobi.WriteLine(g_strUserID & "@" & g_strKDomain)
+        objYobi.Close()
+        objYobi = fs.CreateTextFile(strPath & "\to.txt", True, False)
+        objYobi.WriteLine(g_strKUserName & "@" & g_strKDomain)
+        objYobi.Close()
+        objYobi = fs.CreateTextFile(strPath & "\date.txt", True, False)
+        objYobi.WriteLine(datNow.ToString("ddd, dd MMM yyyy HH:mm:ss +0900", System.Globalization.DateTimeFormatInfo.InvariantInfo))
+        objYobi.Close()
+        objYobi = fs.CreateTextFile(strPath & "\headerad.txt", True, False)
+        objYobi.WriteLine("X-IFArea: " & Mid(g_strUserID, 2, 10) & txtSeirNo.Text & ",00001")
+        objYobi.Close()
+        ' A contact mail carries its subject and text in the body; a data mail's body is empty.
+        objYobi = fs.CreateTextFile(strPath & "\body.txt", True, False)
+        If m_StrDenbSbt(lngRow, 6) = "1" Then
+            objYobi.WriteLine("")
+        Else
+            objYobi.WriteLine(txtNoboriSubject.Text)
+            objYobi.WriteLine(txtNoboriText.Text)
+        End If
+        objYobi.Close()
+
+        '整理番号テーブル更新
+        If NAAP01_KakuNo_Let(1, lngErrCode, strErrMsg) = False Then
+            MsgBox("整理番号テーブルが更新できません。" & vbNewLine & "再度、新規ﾒｰﾙ登録を行って下さい。" & vbNewLine & _
+                   " Code=" & lngErrCode & vbNewLine & " Reason=" & strErrMsg, MsgBoxStyle.Critical, Me.Text)
+            fs.DeleteFolder(strPath, True)
+            Me.Close()
+            Exit Sub
+        End If
+
+        'メールテーブルへ書込み
+        TblData.strTblKakuNo = txtSeirNo.Text                   '管理番号
+        TblData.strTblSeirNo = txtSeirNo.Text                   '整理番号
+        TblData.dteTblSrDate = datNow                           '作成日
+        TblData.strTblDenbnSbt = strDenbnSbt                    '電文種別
+        TblData.strTblDeleteNo = ""                             '取消対象整理番号
+        TblData.strTblAnserKbn = "1"                            '応答区分
+        TblData.strTblNewMailKbn = "●"                         '新着
+        TblData.strTblSubject = m_StrDenbSbt(lngRow, 3)         '件名
+        TblData.strTblDate = datNow.ToString("ddd, dd MMM yyyy HH:mm:ss +0900", System.Globalization.DateTimeFormatInfo.InvariantInfo)
+        TblData.strTblFrom = g_strUserID & "@" & g_strKDomain
+        TblData.strTblTo = g_strKUserName & "@" & g_strKDomain
+        TblData.lngTblFileNum = UBound(strSendFile) + 1         '添付ファイル数
+        TblData.strTblAddFileNm = Join(strSendFile, ",")        '添付ファイル名
+        TblData.strTblNGErrorCD = ""
+        TblData.strTblSinsaYM = ""
+        TblData.lngTblSinsaFileNum = 0
+        TblData.strTblIFContactURL = ""
+        If m_StrDenbSbt(lngRow, 6) = "1" Then
+            TblData.strTblParameter = " "
+            TblData.strTblTextSubject = Mid(txtTextSubject.Text, 1, 40)    '備考･1
+            TblData.strTblText = txtText.Text                              '備考･2
+            TblData.strTblDataSbt = strDataSbt                             'データ種別
+        Else
+            TblData.strTblParameter = IIf(txtParam.Text = "", " ", txtParam.Text)
+            TblData.strTblTextSubject = Mid(txtNoboriSubject.Text, 1, 40)
+            TblData.strTblText = txtNoboriText.Text
+            TblData.strTblDataSbt = ""
+        End If
+
+        If NAAP01_DensoTbl_Add(TblData, lngErrCode, strErrMsg) = False Then
+            MsgBox("新規メール作成でデータベース書き込みエラーが発生しました。" & vbNewLine & _
+                   "再度、データ作成を実行して下さい。" & vbNewLine & vbNewLine & _
+                   " Code=" & lngErrCode & vbNewLine & " Reason=" & strErrMsg, MsgBoxStyle.Critical, Me.Text)
+            ' -2 (the key exists) keeps the folder of the row already there.
+            If lngErrCode <> -2 Then
+                fs.DeleteFolder(strPath, True)
+            End If
+            Exit Sub
+        End If
+
+        Me.Close()
+
+        Exit Sub
+
+        '作成途中のフォルダを削除して中断
+RegistCancel:
+        On Error Resume Next
+        fs.DeleteFolder(strPath, True)
+        Exit Sub
+
+        '例外処理
+ErrorHandler:
+
+        strMessage = "NAAG10(cmdGoRun_Click)でエラーが発生しました。" + vbNewLine + vbNewLine + _
+                     " Code=" + CStr(Err.Number) + vbNewLine + _
+                     " Reason=" + Err.Description
+
+        MsgBox(strMessage, MsgBoxStyle.Critical, Me.Text)
+
+        On Error Resume Next
+        If strPath <> "" Then fs.DeleteFolder(strPath, True)
 
     End Sub
 

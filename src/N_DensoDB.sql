@@ -223,11 +223,12 @@ FROM N0005_SENDTBL
 -- 1 data / 2 contact / 0 not made here, mail kind, accept, return (reply expected) 0/1, attachment,
 -- max attachments, max zipped bytes)
 -- Letter codes: odd first letter = send group (A,C,E,G K/H/F/J users, I,K,M,O T/S users,
--- Q,S,U,W N users), the next letter = its reply.
+-- Q,S,U,W N users), the next letter = its reply. '26' is made by NAAG10's テスト option (A users),
+-- not picked from its list.
 INSERT INTO N1020_DENBSBTTBL VALUES ('21', 'データ送信', 'Transmit DataSend', '', '1', '0', '1', 'データ', '有', '1', '有', 1, 10485760);
 INSERT INTO N1020_DENBSBTTBL VALUES ('22', 'データ取消', 'Transmit DataDelete', '', '1', '0', '0', 'データ', '有', '1', '無', 0, 0);
 INSERT INTO N1020_DENBSBTTBL VALUES ('25', 'テストデータ送信', 'Transmit DataSend', '', '1', '0', '1', 'データ', '有', '1', '有', 1, 10485760);
-INSERT INTO N1020_DENBSBTTBL VALUES ('26', 'テストデータ送信（個人番号）', 'Transmit DataSend', '', '1', '0', '1', 'データ', '有', '1', '有', 1, 10485760);
+INSERT INTO N1020_DENBSBTTBL VALUES ('26', 'テストデータ送信（個人番号）', 'Transmit DataSend', '', '1', '0', '0', 'データ', '有', '1', '有', 1, 10485760);
 INSERT INTO N1020_DENBSBTTBL VALUES ('41', '受理通知', 'Transmit Accept', '', '2', '0', '0', 'データ', '無', '0', '無', 0, 0);
 INSERT INTO N1020_DENBSBTTBL VALUES ('51', '登録通知', 'Transmit Regist', '', '2', '0', '0', 'データ', '無', '0', '無', 0, 0);
 INSERT INTO N1020_DENBSBTTBL VALUES ('52', '取消登録通知', 'Transmit DeleteRegist', '', '2', '0', '0', 'データ', '無', '0', '無', 0, 0);

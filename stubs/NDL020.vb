@@ -49,11 +49,18 @@ Namespace NDL020
         End Function
 
         ' ファイルを圧縮（エントリ名はファイル名のみ）。workDir で作成してから archiveFile へ移す
+        ' files は1ファイルか、ワイルドカード（"フォルダ\*.*"）でフォルダ直下の全ファイル
         ' mode は受け取るだけ（呼出し元は 0）
         Public Function ArchivePackFilesZip(ByVal files As String, ByVal archiveFile As String, ByVal workDir As String, ByVal mode As Integer) As Integer
             m_OutPut = ""
             Dim strSrc As String = FixPath(files)
             Dim strArc As String = FixPath(archiveFile)
+            Dim strList() As String = {strSrc}
+            If Path.GetFileName(strSrc).IndexOfAny(New Char() {"*"c, "?"c}) >= 0 Then
+                Dim strDir As String = Path.GetDirectoryName(strSrc)
+                strList = If(Directory.Exists(strDir), Directory.GetFiles(strDir, Path.GetFileName(strSrc)), New String() {})
+                If strList.Length > 0 Then strSrc = strList(0)
+            End If
             If Not File.Exists(strSrc) Then
                 m_OutPut = "圧縮対象ファイルが存在しません。(" & files & ")"
                 Return 1
@@ -69,7 +76,9 @@ Namespace NDL020
                 Dim strTmp As String = Path.Combine(strWork, Path.GetFileName(strArc))
                 If File.Exists(strTmp) Then File.Delete(strTmp)
                 Using z As ZipArchive = ZipFile.Open(strTmp, ZipArchiveMode.Create)
-                    z.CreateEntryFromFile(strSrc, Path.GetFileName(strSrc), CompressionLevel.Optimal)
+                    For Each f As String In strList
+                        z.CreateEntryFromFile(f, Path.GetFileName(f), CompressionLevel.Optimal)
+                    Next
                 End Using
                 If Not String.Equals(Path.GetFullPath(strTmp), Path.GetFullPath(strArc)) Then
                     If File.Exists(strArc) Then File.Delete(strArc)

@@ -1,6 +1,7 @@
-' Stand-in for NIC790.dll (in-house native conversion DLL): plain CSV -> fixed-length conversion.
-' Every column gets the width (in Shift_JIS bytes) of its widest value in the file, padded with
-' spaces; records end with CRLF when P_UseCrSW = "1".
+' Stand-in for NIC790.dll (in-house native conversion DLL): plain CSV <-> fixed-length conversion.
+' CSV -> fixed: every column gets the width (in Shift_JIS bytes) of its widest value in the file,
+' padded with spaces; records end with CRLF when P_UseCrSW = "1". Fixed -> CSV: each run of
+' spaces ends a column (values hold no spaces), one CSV record per line.
 Option Strict Off
 Imports System.Collections.Generic
 Imports System.IO
@@ -8,9 +9,10 @@ Imports System.Text
 
 Public Module NIC790
 
-    ' P_Kbun "2" = CSV → 固定長（呼出し元はこれのみ）。戻り値 0=正常
+    ' P_Kbun "1" = 固定長 → CSV（新規メール作成）、"2" = CSV → 固定長（受信データ保存）。戻り値 0=正常
     Public Function NIC790_DataConv(ByVal P_Kbun As String, ByVal P_Moto As String, ByVal P_Saki As String, ByVal P_HokenjyaNo As String, ByVal P_DataSbt As String, ByVal P_SrvKbn As String, ByVal P_UseCrSW As String, ByVal P_BaitaiKbn As String, ByVal P_Hantei31Flg As StringBuilder, ByVal P_ErrMsg As StringBuilder) As Integer
         If P_Hantei31Flg IsNot Nothing Then P_Hantei31Flg.Length = 0 : P_Hantei31Flg.Append("0")
+        If P_Kbun = "1" Then Return FixToCsv(P_Moto, P_Saki, P_ErrMsg)
         If P_Kbun <> "2" Then
             Return SetErr(P_ErrMsg, 2, "変換区分に誤りがあります。(" & P_Kbun & ")")
         End If
@@ -60,6 +62,30 @@ Public Module NIC790
                     sb.Append(v).Append(" "c, widths(i) - sjis.GetByteCount(v))
                 Next
                 If blnCrLf Then sb.Append(vbCrLf)
+            Next
+            File.WriteAllBytes(FixPath(strSaki), sjis.GetBytes(sb.ToString()))
+            Return 0
+        Catch ex As Exception
+            Return SetErr(sbErr, 9, "ファイル変換でエラーが発生しました。" & ex.Message)
+        End Try
+    End Function
+
+    Private Function FixToCsv(ByVal strMoto As String, ByVal strSaki As String, ByVal sbErr As StringBuilder) As Integer
+        If sbErr IsNot Nothing Then sbErr.Length = 0
+        Dim sjis As Encoding = Encoding.GetEncoding(932)
+        Dim strIn As String = FixPath(strMoto)
+        If Not File.Exists(strIn) Then
+            Return SetErr(sbErr, 1, "変換元ファイルが存在しません。(" & strMoto & ")")
+        End If
+        Try
+            Dim sb As New StringBuilder
+            For Each strLine As String In File.ReadAllLines(strIn, sjis)
+                If strLine.Trim() = "" Then Continue For
+                Dim vals() As String = strLine.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+                For i As Integer = 0 To vals.Length - 1
+                    If vals(i).IndexOfAny(New Char() {","c, """"c}) >= 0 Then vals(i) = """" & vals(i).Replace("""", """""") & """"
+                Next
+                sb.Append(String.Join(",", vals)).Append(vbCrLf)
             Next
             File.WriteAllBytes(FixPath(strSaki), sjis.GetBytes(sb.ToString()))
             Return 0
