@@ -771,6 +771,8 @@ Module NAAP02
             strReceiveMailFolder = My.Application.Info.DirectoryPath & "\System\MailData\" & g_strOwnNo & "\R_Mail"
             g_lngErrorLogSW_HanyoRB = g_lngActLogSW
             g_lngTraceLogSW_HanyoRB = g_lngTraceLogSW
+            g_lngRetryCnt_HanyoRB = g_lngRetryCnt
+            g_lngRetrySleepTime_HanyoRB = g_lngRetrySleepTime
             ' "0" makes the connection IP address the POP server. Any other value uses
             ' g_strPop3Server.
             If String.Equals(g_strConnInfoChange, "0") Then

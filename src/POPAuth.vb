@@ -4,7 +4,7 @@ Option Explicit On
 Imports Dart.Mail
 
 ''' <summary>
-''' 送信前のPOP認証。表示されるとPOPサーバに接続・認証して切断し、自分は閉じる。
+''' 送信前のPOP認証。アクティブになるとPOPサーバに接続・認証して切断し、自分は閉じる。
 ''' resultCode は 0:認証OK、-1:認証エラー（接続後にサーバが拒否）、1:サーバに接続できない。
 ''' 詳細は g_lngErrCD / g_strErrMsg。
 ''' </summary>
@@ -13,8 +13,13 @@ Friend Class POPAuth
 
 	'認証結果
 	Public resultCode As Integer
+	'認証済SW（Activated は再表示のたびに来るので一度だけ認証する）
+	Private m_blnAuthSW As Boolean
 
-	Private Sub POPAuth_Shown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Shown
+	' HanyoRG と同じく Activated で処理して Close する（Shown の中の Close では閉じない）
+	Private Sub POPAuth_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+		If m_blnAuthSW Then Exit Sub
+		m_blnAuthSW = True
 		Cursor = System.Windows.Forms.Cursors.WaitCursor
 		Me.Refresh()
 		resultCode = POPAuth_Auth()
