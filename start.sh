@@ -14,9 +14,12 @@ for k in peltano kaa01 nka01 nca01 nsa01 nba01; do
   mkdir -p "/etc/mono/registry/ClassesRoot/$k"
   printf '<values>\n<value name="Version"\ntype="int">16777216</value>\n</values>\n' > "/etc/mono/registry/ClassesRoot/$k/values.xml"
 done
+# The program takes the system ANSI code page (Encoding.Default, VB file I/O) to be Shift_JIS, as
+# on a Japanese Windows: Mono follows the locale's charset.
+[ -d /usr/lib/locale/ja_JP.SJIS ] || localedef -f SHIFT_JIS -i ja_JP ja_JP.SJIS 2>/dev/null || true
 # servers: started once, shared by every run and test on this machine
 bash stubs/servers/servers.sh status | grep -q stopped && bash stubs/servers/servers.sh start
 [ "${1:-}" = "--no-run" ] && exit 0
 cd "$APP"
-export MONO_IOMAP=all
+export MONO_IOMAP=all LC_ALL=ja_JP.SJIS
 if [ -n "${DISPLAY:-}" ]; then exec mono PELTANO.exe; else exec xvfb-run -a sh -c '(openbox >/dev/null 2>&1 &) ; exec mono PELTANO.exe'; fi

@@ -7,7 +7,7 @@ dotnet build tests/PELTANO.Tests/PELTANO.Tests.vbproj -nologo -v q
 APP=$PWD/tests/PELTANO.Tests/bin/Debug
 for f in NAB01.exe NAC01.exe NAC41.exe NSA01 NKA01; do cp -r "stubs/programs/bin/$f" "$APP/"; done
 cd "$APP"
-export MONO_IOMAP=all
+export MONO_IOMAP=all LC_ALL=ja_JP.SJIS
 set +e
 OUT=$(mktemp)
 xvfb-run -a mono ~/.nuget/packages/nunit.consolerunner/3.16.3/tools/nunit3-console.exe PELTANO.Tests.dll --noresult "$@" | tee "$OUT"
