@@ -19,6 +19,7 @@ Friend Class NAAG50
 		strUrl = NAAG50_Url_Get(g_strFormObjectName)
 		If strUrl = "" Then
 			MsgBox("表示するURLが設定されていません。", MsgBoxStyle.Exclamation, NAA_MSG_ID)
+			Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
 			Me.Close()
 			Exit Sub
 		End If
@@ -31,11 +32,14 @@ Friend Class NAAG50
 		objResult.Navigate(strUrl)
 		objResult.Visible = True
 
+		'Mono: Close() alone in Shown does not end a ShowDialog opened from another modal form
+		Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		Me.Close()
 		Exit Sub
 
 NAAG50_Err:
 		MsgBox("NAAG50(ブラウザ起動)でエラーが発生しました。" & vbCrLf & vbCrLf & " Code=" & Err.Number & vbCrLf & " Reason=" & Err.Description, MsgBoxStyle.Critical, NAA_MSG_ID)
+		Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		Me.Close()
 
 	End Sub
