@@ -18,7 +18,7 @@ done
 # on a Japanese Windows: Mono follows the locale's charset.
 [ -d /usr/lib/locale/ja_JP.SJIS ] || localedef -f SHIFT_JIS -i ja_JP ja_JP.SJIS 2>/dev/null || true
 # servers: started once, shared by every run and test on this machine
-bash stubs/servers/servers.sh status | grep -q stopped && bash stubs/servers/servers.sh start
+case "$(bash stubs/servers/servers.sh status)" in *stopped*) bash stubs/servers/servers.sh start ;; esac
 [ "${1:-}" = "--no-run" ] && exit 0
 cd "$APP"
 export MONO_IOMAP=all LC_ALL=ja_JP.SJIS

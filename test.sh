@@ -10,7 +10,7 @@ cd "$APP"
 export MONO_IOMAP=all LC_ALL=ja_JP.SJIS
 set +e
 OUT=$(mktemp)
-xvfb-run -a mono ~/.nuget/packages/nunit.consolerunner/3.16.3/tools/nunit3-console.exe PELTANO.Tests.dll --noresult "$@" | tee "$OUT"
+xvfb-run -a mono ~/.nuget/packages/nunit.consolerunner/3.16.3/tools/nunit3-console.exe PELTANO.Tests.dll --noresult --labels=Before "$@" | tee "$OUT"
 rc=${PIPESTATUS[0]}
 sed -n 's/.*Test Count: [0-9]*, Passed: \([0-9]*\), Failed: \([0-9]*\).*/\1 passed, \2 failed/p' "$OUT"
 exit "$rc"

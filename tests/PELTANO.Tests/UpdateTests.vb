@@ -188,14 +188,16 @@ Public Class UpdateTests
 
     <Test>
     Public Sub J20_NAAG40Helpers_FetchReleaseListAndSchedule()
-        Assert.IsTrue(Forms.NAAG60.NAAP01_Down_ReleaseVersion_INI("127.0.0.1", USER_ID, "pass1234", "", NAAP01.g_DownLoadToDir, "ReleaseVersion5.ini"))
-        StringAssert.Contains("[PELTANO]", File.ReadAllText(DownloadDir & "\ReleaseVersion5.ini"))
-        Try
-            Assert.IsTrue(Forms.NAAG60.NAAP01_Down_P_Schedule_INI("127.0.0.1", USER_ID, "pass1234", "", NAAP01.g_DownLoadToDir, "P_SCHEDULE.ini"))
-            Assert.IsTrue(File.Exists(AppDir & "\P_SCHEDULE.ini"))
-        Finally
-            File.Delete(AppDir & "\P_SCHEDULE.ini")
-        End Try
+        Using a As New Answerer(DialogResult.OK)
+            Assert.IsTrue(Forms.NAAG60.NAAP01_Down_ReleaseVersion_INI("127.0.0.1", USER_ID, "pass1234", "", NAAP01.g_DownLoadToDir, "ReleaseVersion5.ini"), a.All)
+            StringAssert.Contains("[PELTANO]", File.ReadAllText(DownloadDir & "\ReleaseVersion5.ini"))
+            Try
+                Assert.IsTrue(Forms.NAAG60.NAAP01_Down_P_Schedule_INI("127.0.0.1", USER_ID, "pass1234", "", NAAP01.g_DownLoadToDir, "P_SCHEDULE.ini"), a.All)
+                Assert.IsTrue(File.Exists(AppDir & "\P_SCHEDULE.ini"))
+            Finally
+                File.Delete(AppDir & "\P_SCHEDULE.ini")
+            End Try
+        End Using
     End Sub
 
     ' ReleaseVersion5.ini を Download に置いて判定する。最初に新しい版を持つ部品が選ばれ、DownloadUse=0 は飛ばす
