@@ -190,28 +190,6 @@ Namespace ADODB
                 Return re
             End SyncLock
         End Function
-
-        Friend Function FixPath(p As String) As String
-            If Path.DirectorySeparatorChar <> "/"c Then Return p
-            p = p.Replace("\"c, "/"c)
-            If p.Length >= 2 AndAlso p(1) = ":"c AndAlso Char.IsLetter(p(0)) Then p = p.Substring(2)
-            Return p
-        End Function
-
-        Friend Function IniValue(file As String, section As String, key As String) As String
-            If Not IO.File.Exists(file) Then Return Nothing
-            Dim inSection = False
-            For Each raw In IO.File.ReadAllLines(file)
-                Dim line = raw.Trim()
-                If line.StartsWith("[") AndAlso line.EndsWith("]") Then
-                    inSection = String.Equals(line.Substring(1, line.Length - 2).Trim(), section, StringComparison.OrdinalIgnoreCase)
-                ElseIf inSection AndAlso line.Contains("=") Then
-                    Dim k = line.Substring(0, line.IndexOf("="c)).Trim()
-                    If String.Equals(k, key, StringComparison.OrdinalIgnoreCase) Then Return line.Substring(line.IndexOf("="c) + 1).Trim()
-                End If
-            Next
-            Return Nothing
-        End Function
     End Module
 
     ''' <summary>SQLite's like(pattern, value), i.e. the LIKE operator, with Jet's pattern rules.</summary>
@@ -260,9 +238,10 @@ Namespace ADODB
                 If kv.Length = 2 AndAlso kv(0).Trim().Equals("DSN", StringComparison.OrdinalIgnoreCase) Then dsn = kv(1).Trim()
             Next
             Dim appDir = AppDomain.CurrentDomain.BaseDirectory
-            Dim dbPath = If(dsn Is Nothing, Nothing, IniValue(Path.Combine(appDir, "odbc.ini"), dsn, "Database"))
-            If String.IsNullOrEmpty(dbPath) Then Throw New ArgumentException("[Microsoft][ODBC Driver Manager] Data source name not found: " & ConnectionString)
-            Dim file = Path.GetFullPath(Path.Combine(appDir, FixPath(dbPath)))
+            Dim dbPath As New StringBuilder(1024)
+            If dsn IsNot Nothing Then GetPrivateProfileString(dsn, "Database", "", dbPath, dbPath.Capacity, Path.Combine(appDir, "odbc.ini"))
+            If dbPath.Length = 0 Then Throw New ArgumentException("[Microsoft][ODBC Driver Manager] Data source name not found: " & ConnectionString)
+            Dim file = Path.GetFullPath(Path.Combine(appDir, FixPath(dbPath.ToString())))
             If Not IO.File.Exists(file) Then
                 Dim script = Path.ChangeExtension(file, ".sql")
                 If Not IO.File.Exists(script) Then Throw New FileNotFoundException("Database file not found and no script to create it: " & file, script)

@@ -20,13 +20,6 @@ Namespace DAO
                 cmd.ExecuteNonQuery()
             End Using
         End Sub
-
-        Private Shared Function FixPath(p As String) As String
-            If Path.DirectorySeparatorChar <> "/"c Then Return p
-            p = p.Replace("\"c, "/"c)
-            If p.Length >= 2 AndAlso p(1) = ":"c AndAlso Char.IsLetter(p(0)) Then p = p.Substring(2)
-            Return p
-        End Function
     End Class
 
 End Namespace

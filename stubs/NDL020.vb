@@ -38,12 +38,6 @@ Namespace NDL020
             End Get
         End Property
 
-        Private Shared Function FixPath(ByVal strPath As String) As String
-            If strPath Is Nothing Then Return ""
-            If Path.DirectorySeparatorChar = "/"c Then Return strPath.Replace("\", "/")
-            Return strPath
-        End Function
-
         Private Shared Function OpenRead(ByVal strArc As String) As ZipArchive
             Return New ZipArchive(File.OpenRead(strArc), ZipArchiveMode.Read, False, Encoding.GetEncoding(932))
         End Function

@@ -13,12 +13,6 @@ Namespace NDL040
         Private Shared ReadOnly Magic() As Byte = Encoding.ASCII.GetBytes("NDL040")
         Private Const CHECK_LEN As Integer = 16
 
-        Private Shared Function FixPath(ByVal strPath As String) As String
-            If strPath Is Nothing Then Return ""
-            If Path.DirectorySeparatorChar = "/"c Then Return strPath.Replace("\", "/")
-            Return strPath
-        End Function
-
         Private Shared Function KeyBytes(ByVal password As String) As Byte()
             Return Encoding.GetEncoding(932).GetBytes(If(password, ""))
         End Function

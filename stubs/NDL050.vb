@@ -12,12 +12,6 @@ Namespace NDL050
         Private Shared ReadOnly Magic() As Byte = Encoding.ASCII.GetBytes("NDL050")
         Private Const ITERATIONS As Integer = 10000
 
-        Private Shared Function FixPath(ByVal strPath As String) As String
-            If strPath Is Nothing Then Return ""
-            If Path.DirectorySeparatorChar = "/"c Then Return strPath.Replace("\", "/")
-            Return strPath
-        End Function
-
         ' 鍵(32) と確認値(32) をパスワードと salt から導出
         Private Shared Sub Derive(ByVal password As String, ByVal salt() As Byte, ByRef key() As Byte, ByRef check() As Byte)
             Using kdf As New Rfc2898DeriveBytes(Encoding.UTF8.GetBytes(password), salt, ITERATIONS)

@@ -31,12 +31,6 @@ Public Module NIC790
         Return code
     End Function
 
-    Private Function FixPath(ByVal strPath As String) As String
-        If strPath Is Nothing Then Return ""
-        If Path.DirectorySeparatorChar = "/"c Then Return strPath.Replace("\", "/")
-        Return strPath
-    End Function
-
     Private Function CsvToFix(ByVal strMoto As String, ByVal strSaki As String, ByVal blnCrLf As Boolean, ByVal sbErr As StringBuilder) As Integer
         If sbErr IsNot Nothing Then sbErr.Length = 0
         Dim sjis As Encoding = Encoding.GetEncoding(932)

@@ -18,8 +18,7 @@ Namespace Qsec
                 message = "モード指定に誤りがあります。(" & mode & ")"
                 Return 9
             End If
-            Dim strPath As String = If(filePath, "")
-            If Path.DirectorySeparatorChar = "/"c Then strPath = strPath.Replace("\", "/")
+            Dim strPath As String = FixPath(filePath)
             If Not File.Exists(strPath) Then
                 message = "ファイルが存在しません。(" & filePath & ")"
                 Return 1

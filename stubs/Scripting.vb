@@ -102,13 +102,6 @@ Namespace Scripting
             Return If(unicode, Encoding.Unicode, Encoding.GetEncoding(932))
         End Function
 
-        Private Shared Function FixPath(p As String) As String
-            If Path.DirectorySeparatorChar <> "/"c Then Return p
-            p = p.Replace("\"c, "/"c)
-            If p.Length >= 2 AndAlso p(1) = ":"c AndAlso Char.IsLetter(p(0)) Then p = p.Substring(2)
-            Return p
-        End Function
-
         Private Shared Function HasWildcard(spec As String) As Boolean
             Return spec.IndexOfAny(New Char() {"*"c, "?"c}) >= 0
         End Function

@@ -13,10 +13,12 @@ Public Module Win32Api
     Private ReadOnly m_IniLock As New Object
     Private ReadOnly m_SJIS As Encoding = Encoding.GetEncoding(932)
 
-    ' パス区切り（Unix では \ を / に直す）
-    Private Function FixPath(ByVal strPath As String) As String
+    ' Windows のパスをこの機械のものに（Unix では \ を / に直し、ドライブ名を落とす）。スタブ共通
+    Friend Function FixPath(ByVal strPath As String) As String
         If strPath Is Nothing Then Return ""
-        If Path.DirectorySeparatorChar = "/"c Then Return strPath.Replace("\", "/")
+        If Path.DirectorySeparatorChar <> "/"c Then Return strPath
+        strPath = strPath.Replace("\"c, "/"c)
+        If strPath.Length >= 2 AndAlso strPath(1) = ":"c AndAlso Char.IsLetter(strPath(0)) Then strPath = strPath.Substring(2)
         Return strPath
     End Function
 
