@@ -523,14 +523,14 @@ Namespace Dart.Mail
         End Property
     End Class
 
-    Public Class Pop
+    ' ---- Pop と Smtp に共通: Session、Connection（ログ）、平文での接続 ----
+
+    Public MustInherit Class MailComponent
         Inherits Component
         Private m_Session As New MailSession
-        Private ReadOnly m_Connection As TcpBase
-        Private m_Messages As New PopMessageCollection(New List(Of PopMessage))
-        Friend Client As MailKit.Net.Pop3.Pop3Client
+        Protected ReadOnly m_Connection As TcpBase
 
-        Public Sub New()
+        Protected Sub New()
             m_Connection = New TcpBase(Me)
         End Sub
 
@@ -543,6 +543,20 @@ Namespace Dart.Mail
             End Set
         End Property
 
+        ''' <summary>Session.RemoteEndPoint へ平文で接続する。接続後の待ち時間は ioTimeout (0 なら接続時のまま)。</summary>
+        Protected Sub ConnectClient(client As MailKit.MailService, ioTimeout As Integer)
+            If m_Session.ConnectTimeout > 0 Then client.Timeout = m_Session.ConnectTimeout
+            client.Connect(m_Session.RemoteEndPoint.Host, m_Session.RemoteEndPoint.Port, MailKit.Security.SecureSocketOptions.None)
+            If ioTimeout > 0 Then client.Timeout = ioTimeout
+        End Sub
+    End Class
+
+    Public Class Pop
+        Inherits MailComponent
+        Private m_Messages As New PopMessageCollection(New List(Of PopMessage))
+        Friend Client As MailKit.Net.Pop3.Pop3Client
+
+        ' Handles X.Connection.Log: VB wants the Content property declared on the WithEvents variable's own type
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
         Public ReadOnly Property Connection As TcpBase
             Get
@@ -559,10 +573,8 @@ Namespace Dart.Mail
         ''' <summary>Session.RemoteEndPoint へ平文で接続する。失敗は MailKit/ソケットの例外のまま。</summary>
         Public Sub Connect()
             If Client IsNot Nothing Then Client.Dispose()
-            Client = New MailKit.Net.Pop3.Pop3Client(New LogHook(m_Connection))
-            If m_Session.ConnectTimeout > 0 Then Client.Timeout = m_Session.ConnectTimeout
-            Client.Connect(m_Session.RemoteEndPoint.Host, m_Session.RemoteEndPoint.Port, MailKit.Security.SecureSocketOptions.None)
-            If m_Connection.SocketOption.ReceiveTimeout > 0 Then Client.Timeout = m_Connection.SocketOption.ReceiveTimeout
+            Client = New MailKit.Net.Pop3.Pop3Client(New LogHook(Connection))
+            ConnectClient(Client, Connection.SocketOption.ReceiveTimeout)
         End Sub
 
         ''' <summary>USER/PASS でログインし、メッセージ一覧 (UIDL、LIST) を作る。</summary>
@@ -570,7 +582,7 @@ Namespace Dart.Mail
             If Client Is Nothing Then Throw New InvalidOperationException("Not connected.")
             Client.AuthenticationMechanisms.Clear()
             Client.Capabilities = Client.Capabilities And Not MailKit.Net.Pop3.Pop3Capabilities.Apop
-            Client.Authenticate(m_Session.Username, m_Session.Password)
+            Client.Authenticate(Session.Username, Session.Password)
             Dim n As Integer = Client.Count
             Dim uids As IList(Of String) = Nothing
             Dim sizes As IList(Of Integer) = Nothing
@@ -616,24 +628,10 @@ Namespace Dart.Mail
     ' ---- SMTP ----
 
     Public Class Smtp
-        Inherits Component
-        Private m_Session As New MailSession
-        Private ReadOnly m_Connection As TcpBase
+        Inherits MailComponent
         Private m_Client As MailKit.Net.Smtp.SmtpClient
 
-        Public Sub New()
-            m_Connection = New TcpBase(Me)
-        End Sub
-
-        Public Property Session As MailSession
-            Get
-                Return m_Session
-            End Get
-            Set(value As MailSession)
-                m_Session = value
-            End Set
-        End Property
-
+        ' Handles X.Connection.Log: VB wants the Content property declared on the WithEvents variable's own type
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
         Public ReadOnly Property Connection As TcpBase
             Get
@@ -645,10 +643,8 @@ Namespace Dart.Mail
         Public Sub Send(message As MailMessage)
             If m_Client Is Nothing OrElse Not m_Client.IsConnected Then
                 If m_Client IsNot Nothing Then m_Client.Dispose()
-                m_Client = New MailKit.Net.Smtp.SmtpClient(New LogHook(m_Connection))
-                If m_Session.ConnectTimeout > 0 Then m_Client.Timeout = m_Session.ConnectTimeout
-                m_Client.Connect(m_Session.RemoteEndPoint.Host, m_Session.RemoteEndPoint.Port, MailKit.Security.SecureSocketOptions.None)
-                If m_Connection.SocketOption.SendTimeout > 0 Then m_Client.Timeout = m_Connection.SocketOption.SendTimeout
+                m_Client = New MailKit.Net.Smtp.SmtpClient(New LogHook(Connection))
+                ConnectClient(m_Client, Connection.SocketOption.SendTimeout)
             End If
             m_Client.Send(message.ToMime())
         End Sub
