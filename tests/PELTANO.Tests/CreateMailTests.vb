@@ -8,18 +8,7 @@ Public Class CreateMailTests
 
     Private Const PWD As String = "pass1234"
     Private m_Work As String
-    Private m_Msgs As New List(Of String)
-    Private WithEvents m_Timer As New Timer With {.Interval = 100}
-
-    ' 表示されたメッセージボックスを閉じて文言を残す（Mono の MessageBoxForm）
-    Private Sub m_Timer_Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.GetType().Name = "MessageBoxForm" Then
-                m_Msgs.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                f.DialogResult = DialogResult.OK
-            End If
-        Next
-    End Sub
+    Private m_Box As MsgBoxAnswerer
 
     ' NAAGIN と同じセッション情報（K ユーザ、連絡電文も作れる）
     <SetUp>
@@ -37,24 +26,16 @@ Public Class CreateMailTests
         m_Work = Path.Combine(Path.GetTempPath(), "CreateMailTests")
         If Directory.Exists(m_Work) Then Directory.Delete(m_Work, True)
         Directory.CreateDirectory(m_Work)
-        m_Msgs.Clear()
-        m_Timer.Start()
+        m_Box = New MsgBoxAnswerer(DialogResult.OK)
     End Sub
 
     <TearDown>
     Public Sub StopTimer()
-        m_Timer.Stop()
+        m_Box.Dispose()
     End Sub
 
-    ' VB の既定のフォームインスタンス（My.Forms）
-    Private Shared ReadOnly Property F As Object
-        Get
-            Return GetType(NAAP01).Assembly.GetType("PELTANO.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
-        End Get
-    End Property
-
     Private Shared Sub Run(ByVal frm As Object, ByVal strHandler As String)
-        frm.GetType().GetMethod(strHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm, EventArgs.Empty})
+        CallHandler(frm, strHandler)
     End Sub
 
     Private Function MailDir(ByVal strKakuNo As String) As String
@@ -76,11 +57,11 @@ Public Class CreateMailTests
 
     ' NAAG00 のボックスの一覧（送信待ち）
     Private Function WaitList(ByVal strNode As String) As ListView
-        F.NAAG00.tvTreeView.Nodes.Clear()
-        F.NAAG00.tvTreeView.SelectedNode = F.NAAG00.tvTreeView.Nodes.Add(strNode, strNode)
+        Forms.NAAG00.tvTreeView.Nodes.Clear()
+        Forms.NAAG00.tvTreeView.SelectedNode = Forms.NAAG00.tvTreeView.Nodes.Add(strNode, strNode)
         Dim lngErr As Integer, strMsg As String = ""
         Assert.IsTrue(If(strNode = "R1C1M1", NAAP01.NAAP01_SendWait_View(lngErr, strMsg), NAAP01.NAAP01_SendWait_N_View(lngErr, strMsg)), strMsg)
-        Return F.NAAG00.lstListView
+        Return Forms.NAAG00.lstListView
     End Function
 
     <Test>
@@ -93,7 +74,7 @@ Public Class CreateMailTests
         frm.txtDataSbt.Text = "H11"
         Run(frm, "cmdGoRun_Click")
 
-        CollectionAssert.IsEmpty(m_Msgs)
+        CollectionAssert.IsEmpty(m_Box.Texts)
         Dim item As ListViewItem = WaitList("R1C1M1").Items(0)
         Assert.AreEqual({"データ送信", strKakuNo, "KYUFU202.csv", "H11", "21"}, {item.SubItems(2).Text, item.SubItems(3).Text, item.SubItems(6).Text, item.SubItems(7).Text, item.SubItems(10).Text})
         ' 送信用の Files の zip は登録パスワードで復号すると WorkFiles の zip になる
@@ -155,7 +136,7 @@ Public Class CreateMailTests
         Next
         Run(frm, "cmdGoRun_Click")
 
-        Assert.AreEqual({"０バイトのファイルは添付できません。", "メールに添付するファイル数が上限を超えています。" & vbCrLf & "ファイル添付可能数は、5ファイルです。"}, m_Msgs.ToArray())
+        Assert.AreEqual({"０バイトのファイルは添付できません。", "メールに添付するファイル数が上限を超えています。" & vbCrLf & "ファイル添付可能数は、5ファイルです。"}, m_Box.Texts.ToArray())
         Assert.IsFalse(Directory.Exists(AppDir & "/System/MailData/" & NAAP01.g_strOwnNo & "/S_Mail"))
     End Sub
 

@@ -10,18 +10,17 @@ Public Class EntryImportTests
     Private Const CTL_S As String = "1,00001,01,20250101,S11,234567,X,56,1,202501"
     Private Const CTL_H As String = "1,00001,01,20250101,H31,X,234567,X,X,1,202501"
 
-    Private m_Msgs As New List(Of String)
-    Private WithEvents m_Timer As Timer
+    Private m_Box As MsgBoxAnswerer
 
+    ' メッセージは「はい」（OK）で閉じる
     <SetUp>
     Public Sub SetUp()
-        m_Msgs.Clear()
-        m_Timer = New Timer With {.Interval = 100, .Enabled = True}
+        m_Box = New MsgBoxAnswerer(DialogResult.Yes)
     End Sub
 
     <TearDown>
     Public Sub TearDown()
-        m_Timer.Dispose()
+        m_Box.Dispose()
     End Sub
 
     ' --- J7 取込（S ユーザ、起動時と同じ）: 出力フォルダのCSVのうちコントロールレコードが合うものだけ一覧する
@@ -62,7 +61,7 @@ Public Class EntryImportTests
             f.cmdMakeMail.PerformClick()
             Assert.AreEqual("×", f.lstListView.Items(0).SubItems(1).Text)
         End Using
-        Assert.Contains("送信ファイルにエラーがあります。エラーリストを表示しますか？", m_Msgs)
+        Assert.Contains("送信ファイルにエラーがあります。エラーリストを表示しますか？", m_Box.Texts)
         StringAssert.Contains("ChkErrXml", File.ReadAllText(strLog))
         Assert.IsTrue(File.Exists(Path.Combine(strDir.Replace("\", "/"), "SBAD01.csv")))
         Assert.AreEqual(0, SendWaitCount())
@@ -77,7 +76,7 @@ Public Class EntryImportTests
             f.lstListView.Items(0).Selected = False
             f.cmdMakeMail.PerformClick()
         End Using
-        Assert.AreEqual({"送信可能ファイルが選択されていません。" & vbCrLf & "送信可能ファイルを選択して下さい。"}, m_Msgs)
+        Assert.AreEqual({"送信可能ファイルが選択されていません。" & vbCrLf & "送信可能ファイルを選択して下さい。"}, m_Box.Texts)
     End Sub
 
     ' --- J9 削除（S ユーザ）
@@ -89,7 +88,7 @@ Public Class EntryImportTests
             f.cmdDelete.PerformClick()
             Assert.AreEqual(0, f.lstListView.Items.Count)
         End Using
-        Assert.AreEqual({"選択された送信可能ファイル（1件）を削除します。よろしいですか？", "削除処理が終了しました。"}, m_Msgs)
+        Assert.AreEqual({"選択された送信可能ファイル（1件）を削除します。よろしいですか？", "削除処理が終了しました。"}, m_Box.Texts)
         Assert.IsFalse(File.Exists(Path.Combine(strDir.Replace("\", "/"), "SDEL01.csv")))
     End Sub
 
@@ -121,7 +120,7 @@ Public Class EntryImportTests
             f.cmdDelete.PerformClick()
             Assert.AreEqual(0, f.lstListView.Items.Count)
         End Using
-        Assert.AreEqual({"選択された交換情報ファイル（1件）を削除します。よろしいですか？", "削除処理が終了しました。"}, m_Msgs)
+        Assert.AreEqual({"選択された交換情報ファイル（1件）を削除します。よろしいですか？", "削除処理が終了しました。"}, m_Box.Texts)
         Assert.IsFalse(File.Exists(Path.Combine(strDir.Replace("\", "/"), "HDEL01.csv")))
     End Sub
 
@@ -207,9 +206,9 @@ Public Class EntryImportTests
     Private Sub AssertMailsMade(ByVal f As Form, ByVal strDir As String, ByVal intCount As Integer)
         Dim lst = CType(f.Controls.Find("lstListView", True)(0), ListView)
         For Each item As ListViewItem In lst.Items
-            Assert.AreEqual("○", item.SubItems(1).Text, String.Join(" / ", m_Msgs))
+            Assert.AreEqual("○", item.SubItems(1).Text, String.Join(" / ", m_Box.Texts))
         Next
-        Assert.AreEqual("メール作成処理が終了しました。", m_Msgs.Last())
+        Assert.AreEqual("メール作成処理が終了しました。", m_Box.Texts.Last())
         Assert.AreEqual(intCount, SendWaitCount())
         Dim strLocal = strDir.Replace("\", "/")
         Assert.AreEqual(0, Directory.GetFiles(strLocal, "*.csv").Count(Function(s) Not Path.GetFileName(s).StartsWith("OTHER")))
@@ -227,16 +226,6 @@ Public Class EntryImportTests
 
     Private Sub WriteCsv(ByVal strFolder As String, ByVal strName As String, ParamArray lines() As String)
         File.WriteAllText(Path.Combine(strFolder.Replace("\", "/"), strName), String.Join(vbCrLf, lines) & vbCrLf, System.Text.Encoding.GetEncoding("shift_jis"))
-    End Sub
-
-    ' 表示されたメッセージボックスの本文を記録し、「はい」（OK）で閉じる
-    Private Sub m_Timer_Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            If f.GetType().Name = "MessageBoxForm" AndAlso f.DialogResult = DialogResult.None Then
-                m_Msgs.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                f.DialogResult = DialogResult.Yes
-            End If
-        Next
     End Sub
 
 End Class

@@ -60,17 +60,13 @@ Public Class MailTests
         If m_Timer IsNot Nothing Then m_Timer.Dispose()
     End Sub
 
-    Private Shared Sub Invoke(frm As Form, name As String)
-        frm.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {frm, EventArgs.Empty})
-    End Sub
-
     ' ﾃｽﾄﾒｰﾙ作成(NAAG12 の登録)。整理番号を返す
     Private Function CreateTestMail() As String
         Dim strKakuNo As String = "", lngErr As Integer, strMsg As String = ""
         Assert.IsTrue(NAAP01.NAAP01_KakuNo_Get(strKakuNo, lngErr, strMsg), strMsg)
         Using frm As New NAAG12
             frm.txtSeirNo.Text = strKakuNo
-            Invoke(frm, "cmdGoRun_Click")
+            CallHandler(frm, "cmdGoRun_Click")
         End Using
         Return strKakuNo
     End Function
@@ -205,7 +201,7 @@ Public Class MailTests
         Using frm As New NAAG11
             frm.txtDeleteNo.Text = strSeirNo
             frm.txtSeirNo.Text = strKakuNo
-            Invoke(frm, "cmdGoRun_Click")
+            CallHandler(frm, "cmdGoRun_Click")
         End Using
         Assert.AreEqual("1", Scalar("SELECT N0010_ANSERKBN FROM N0010_DENSOTBL WHERE N0010_DENBNSBT='22'"))
         SendAll()

@@ -8,41 +8,20 @@ Public Class ReceivedMailTests
 
     Private Const PWD As String = "secret12"
     Private m_Seq As Integer
-    Private m_Msgs As New List(Of String)
-    Private m_Timer As System.Threading.Timer
-
-    ' 表示されたメッセージボックス（Mono の MessageBoxForm）を OK で閉じ、文言を残す
-    Private Sub CloseMsgBox(ByVal state As Object)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.GetType().Name = "MessageBoxForm" AndAlso f.DialogResult = DialogResult.None Then
-                SyncLock m_Msgs
-                    m_Msgs.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                End SyncLock
-                f.BeginInvoke(Sub() f.DialogResult = DialogResult.OK)
-            End If
-        Next
-    End Sub
+    Private m_Box As MsgBoxAnswerer
 
     <SetUp>
     Public Sub Login()
         FreshStart()
         Assert.IsTrue(NAAP01.NAAP01_FileCreate_Proc(0, ""))
         Login("S00003456789")
-        m_Msgs.Clear()
-        m_Timer = New System.Threading.Timer(AddressOf CloseMsgBox, Nothing, 100, 100)
+        m_Box = New MsgBoxAnswerer(DialogResult.OK)
     End Sub
 
     <TearDown>
     Public Sub StopTimer()
-        m_Timer.Dispose()
+        m_Box.Dispose()
     End Sub
-
-    ' VB の既定のフォームインスタンス（My.Forms）
-    Private Shared ReadOnly Property F As Object
-        Get
-            Return GetType(NAAP01).Assembly.GetType("PELTANO.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
-        End Get
-    End Property
 
     ' NAAGIN と同じセッション情報
     Private Sub Login(ByVal strUserID As String)
@@ -108,9 +87,9 @@ Public Class ReceivedMailTests
 
     ' NAAG00 のボックスを選び、先頭行にフォーカス
     Private Sub SelectBox(ByVal strNode As String)
-        Dim h As IntPtr = F.NAAG00.lstListView.Handle
-        F.NAAG00.tvTreeView.Nodes.Clear()
-        F.NAAG00.tvTreeView.SelectedNode = F.NAAG00.tvTreeView.Nodes.Add(strNode, strNode)
+        Dim h As IntPtr = Forms.NAAG00.lstListView.Handle
+        Forms.NAAG00.tvTreeView.Nodes.Clear()
+        Forms.NAAG00.tvTreeView.SelectedNode = Forms.NAAG00.tvTreeView.Nodes.Add(strNode, strNode)
         Dim lngErr As Integer, strMsg As String = ""
         Select Case strNode
             Case "R1C1M2" : NAAP01.NAAP01_SendAns_View(lngErr, strMsg)
@@ -118,9 +97,9 @@ Public Class ReceivedMailTests
             Case "R1C4M1" : NAAP01.NAAP01_SinsaPrt_View(lngErr, strMsg)
             Case "R1C5M1" : NAAP01.NAAP01_RenRcv_View(lngErr, strMsg)
         End Select
-        F.NAAG00.lstListView.FocusedItem = F.NAAG00.lstListView.Items(0)
-        Assert.IsNotNull(F.NAAG00.lstListView.FocusedItem)
-        Assert.AreEqual(strNode, F.NAAG00.tvTreeView.SelectedNode.Name)
+        Forms.NAAG00.lstListView.FocusedItem = Forms.NAAG00.lstListView.Items(0)
+        Assert.IsNotNull(Forms.NAAG00.lstListView.FocusedItem)
+        Assert.AreEqual(strNode, Forms.NAAG00.tvTreeView.SelectedNode.Name)
     End Sub
 
     Private Shared Function Field(ByVal strKakuNo As String, ByVal strField As String) As String
@@ -132,10 +111,10 @@ Public Class ReceivedMailTests
 
     ' 画面のイベント処理を呼び、出たメッセージを返す
     Private Function Run(ByVal frm As Object, ByVal strHandler As String) As String
-        m_Msgs.Clear()
-        frm.GetType().GetMethod(strHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(frm, {frm, EventArgs.Empty})
+        m_Box.Texts.Clear()
+        CallHandler(frm, strHandler)
         Application.DoEvents()
-        Return String.Join("|", m_Msgs)
+        Return m_Box.All
     End Function
 
     <Test>
@@ -147,7 +126,7 @@ Public Class ReceivedMailTests
         Assert.IsFalse(NAAP01.NAAP01_Aes_ReDecrypt(strKakuNo, "61"))
         Assert.AreEqual("6", Field(strKakuNo, "N0010_ANSERKBN"))
         SelectBox("R1C3M1")
-        Dim frm = F.NAAG02
+        Dim frm = Forms.NAAG02
         frm.Show()
         StringAssert.Contains("パスワードが設定されていません", Run(frm, "cmdGoRun_Click"))
         frm.txtEncPassword.Text = "wrong"
@@ -170,8 +149,8 @@ Public Class ReceivedMailTests
 
     Private Function OpenForm(ByVal strForm As String, ByVal strNode As String) As Object
         SelectBox(strNode)
-        CallByName(F, strForm, CallType.Get).Dispose()     ' NAAG00 と同じく毎回新しいインスタンス
-        Dim frm = CallByName(F, strForm, CallType.Get)
+        CallByName(Forms, strForm, CallType.Get).Dispose()     ' NAAG00 と同じく毎回新しいインスタンス
+        Dim frm = CallByName(Forms, strForm, CallType.Get)
         frm.Show()
         Return frm
     End Function
@@ -290,18 +269,18 @@ Public Class ReceivedMailTests
         Run(frm, "lstListView_Click")
         StringAssert.Contains("様式エラーがあります", frm.txtText.Text)
         Assert.AreEqual(2, frm.lstListViewAddFil.Items.Count)
-        Dim g22 = F.NAAG22
+        Dim g22 = Forms.NAAG22
         g22.Show()
         Assert.AreEqual(2, g22.lstListView.Items.Count)
         Assert.AreEqual("E001", g22.lstListView.Items(0).SubItems(4).Text)
         g22.Close()
-        Dim g23 = F.NAAG23
+        Dim g23 = Forms.NAAG23
         g23.Show()
         StringAssert.Contains("<Count>2</Count>", File.ReadAllText(AppDir & "/System/Temp/Xml/Web様式情報.XML", Text.Encoding.GetEncoding(932)))
         g23.Close()
         ' 添付確認（NAAG25）: 保存先なしはメッセージ、指定すれば添付をコピー
         NAAP01.g_strFormObjectName = "NAAG01"
-        Dim g25 = F.NAAG25
+        Dim g25 = Forms.NAAG25
         g25.Show()
         g25._optKinou_0.Checked = True
         g25.txtOutFile.Text = ""
@@ -343,13 +322,13 @@ Public Class ReceivedMailTests
 
     <Test>
     Public Sub J07_PasswordChange_OpensPasswordPage()
-        F.NAAG00.mnuChangePassword.PerformClick()
+        Forms.NAAG00.mnuChangePassword.PerformClick()
         Assert.AreEqual("https://127.0.0.1/password/", SHDocVw.InternetExplorer.LastUrl)
     End Sub
 
     <Test>
     Public Sub J08_TekiseiWeb_OpensUrlAddInfoPage()
-        F.NAAG00.mnuInternetExplorer.PerformClick()
+        Forms.NAAG00.mnuInternetExplorer.PerformClick()
         Assert.AreEqual("https://127.0.0.1/tekisei/", SHDocVw.InternetExplorer.LastUrl)
     End Sub
 

@@ -9,45 +9,6 @@ Public Class UpdateTests
 
     Private Const USER_ID As String = "H00002345678"
 
-    ' MsgBox の自動応答: 出たメッセージを記録し、answer で閉じる（OK だけの箱も閉じる）
-    Private Class Answerer
-        Implements IDisposable
-        Public ReadOnly Texts As New List(Of String)
-        Private ReadOnly m_Answer As DialogResult
-        Private WithEvents m_Timer As New Timer With {.Interval = 50}
-
-        Public Sub New(ByVal answer As DialogResult)
-            m_Answer = answer
-            m_Timer.Start()
-        End Sub
-
-        Public ReadOnly Property All As String
-            Get
-                Return String.Join("|", Texts)
-            End Get
-        End Property
-
-        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_Timer.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
-                    Texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                    f.DialogResult = m_Answer
-                End If
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            m_Timer.Dispose()
-        End Sub
-    End Class
-
-    ' 既定のインスタンス（NAAG40 や NAAG26/62 が使うもの）
-    Private ReadOnly Property Forms As Object
-        Get
-            Return Global.PELTANO.My.MyProject.Forms
-        End Get
-    End Property
-
     Private ReadOnly Property DownloadDir As String
         Get
             Return AppDir & "\Download"
@@ -72,7 +33,7 @@ Public Class UpdateTests
 
     ' NAAG60 の［受信］を押し、出たメッセージを返す
     Private Function Receive(ByVal answer As DialogResult) As String
-        Using a As New Answerer(answer)
+        Using a As New MsgBoxAnswerer(answer)
             Dim f As New NAAG60
             f.Show()
             f.cmdRecieve.PerformClick()
@@ -125,7 +86,7 @@ Public Class UpdateTests
         Dim ini As String = AppDir & "\N_DensoEx.ini"
         Dim saved As String = File.ReadAllText(ini)
         Try
-            Using a As New Answerer(DialogResult.OK)
+            Using a As New MsgBoxAnswerer(DialogResult.OK)
                 Dim f As New NAAG61
                 f.Show()
                 f.optKAA01_2.Checked = True
@@ -147,7 +108,7 @@ Public Class UpdateTests
         Dim dest As String = Path.Combine(Path.GetTempPath(), "issue4-naag26")
         Directory.CreateDirectory(dest)
         Try
-            Using a As New Answerer(DialogResult.OK)
+            Using a As New MsgBoxAnswerer(DialogResult.OK)
                 Dim f As New NAAG26
                 f.Show()
                 f.cmdGoRun.PerformClick()
@@ -166,7 +127,7 @@ Public Class UpdateTests
     <Test>
     Public Sub J29_NAAG62_DeletesRowAndFile()
         ShowProgramBox()
-        Using a As New Answerer(DialogResult.OK)
+        Using a As New MsgBoxAnswerer(DialogResult.OK)
             Dim f As New NAAG62
             f.Show()
             f.cmdGoRun.PerformClick()
@@ -179,7 +140,7 @@ Public Class UpdateTests
     <Test>
     Public Sub J30_DensoStart_UnappliedDownload_IsOffered()
         Receive(DialogResult.No)
-        Using a As New Answerer(DialogResult.No)
+        Using a As New MsgBoxAnswerer(DialogResult.No)
             NAAP01.DENSO_START()
             StringAssert.StartsWith("伝送通信ソフトのダウンロード済み更新ファイルが未適用の状態です。", a.All)
         End Using
@@ -188,7 +149,7 @@ Public Class UpdateTests
 
     <Test>
     Public Sub J20_NAAG40Helpers_FetchReleaseListAndSchedule()
-        Using a As New Answerer(DialogResult.OK)
+        Using a As New MsgBoxAnswerer(DialogResult.OK)
             Assert.IsTrue(Forms.NAAG60.NAAP01_Down_ReleaseVersion_INI("127.0.0.1", USER_ID, "pass1234", "", NAAP01.g_DownLoadToDir, "ReleaseVersion5.ini"), a.All)
             StringAssert.Contains("[PELTANO]", File.ReadAllText(DownloadDir & "\ReleaseVersion5.ini"))
             Try
