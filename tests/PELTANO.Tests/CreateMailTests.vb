@@ -10,14 +10,12 @@ Public Class CreateMailTests
     Private m_Work As String
     Private m_Box As MsgBoxAnswerer
 
-    ' NAAGIN と同じセッション情報（K ユーザ、連絡電文も作れる）
+    ' K ユーザ（連絡電文も作れる）を登録して NAAGIN でログインする
     <SetUp>
     Public Sub Login()
         FreshStart()
-        NAAP01.g_strUserID = "K00002345678"
-        NAAP01.g_strOwnNo = Mid(NAAP01.g_strUserID, 2, 10)
-        NAAP01.g_strOwnNoSeq = Mid(NAAP01.g_strUserID, 12, 1)
-        NAAP01.g_IsNumUser = False
+        AddUser("K00002345678")
+        Assert.IsTrue(NAAGIN.NAAGIN_Login(0, "pass1234"))
         NAAP01.g_strKUserName = "center"
         NAAP01.g_strKDomain = "localhost"
         NAAP01.g_lngEncSW = 0

@@ -23,15 +23,11 @@ Public Class ReceivedMailTests
         m_Box.Dispose()
     End Sub
 
-    ' NAAGIN と同じセッション情報
+    ' 利用者を登録して NAAGIN でログインする（接続先 127.0.0.1）
     Private Sub Login(ByVal strUserID As String)
-        NAAP01.g_strUserID = strUserID
-        NAAP01.g_strOwnNo = If("STNABC".Contains(strUserID(0)), strUserID(0) & "000" & Mid(strUserID, 6, 6), Mid(strUserID, 2, 10))
-        NAAP01.g_strOwnNoSeq = Mid(strUserID, 12, 1)
-        NAAP01.g_IsNumUser = "ABC".Contains(strUserID(0))
+        AddUser(strUserID)
+        Assert.IsTrue(NAAGIN.NAAGIN_Login(Array.FindIndex(NAAP01.g_UserIdTbl, Function(u) u.strTblUserID = strUserID), "pass1234"))
         NAAP01.g_strEncPassword = PWD
-        NAAP01.g_strConnInfoChange = "0"
-        NAAP01.g_strConnIpAddr = "127.0.0.1"
         Dim strMail As String = AppDir & "/System/MailData/" & NAAP01.g_strOwnNo
         If Directory.Exists(strMail) Then Directory.Delete(strMail, True)
     End Sub
