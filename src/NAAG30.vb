@@ -389,8 +389,8 @@ cmdMailMake_Err:
 
     On Error GoTo autodatetime_DblClick_err
 
-    ' Shown warns about an empty list only if the form was not disposed in Load.
-    If lstListView.Items.Count = 0 Then
+    ' Shown warns about an empty list only if the form was not ended in Load.
+    If lstListView.Items.Count = 0 And DialogResult = DialogResult.None Then
       Call MsgBox("該当する送信可能ファイルは存在しません。", MsgBoxStyle.Exclamation, Me.Text)
     End If
 

@@ -99,11 +99,11 @@ Friend Class NAAG31
 
             cmdMakeMail.Select()
 
-            ' With no files and intMessageShowK = 1, the flag is reset and the form is disposed
-            ' from Load rather than left open with an empty list.
+            ' With no files and intMessageShowK = 1, the flag is reset and the form ends itself
+            ' through DialogResult (Dispose during Load fails the caller's ShowDialog).
             If lstListView.Items.Count = 0 And intMessageShowK = 1 Then
                 intMessageShowK = 0
-                MyBase.Dispose()
+                DialogResult = DialogResult.Cancel
                 Exit Sub
             End If
         End If
@@ -352,7 +352,7 @@ cmdMakeMail_Click_Err:
 
         On Error GoTo NAAG31_Shown_Err
 
-        If lstListView.Items.Count = 0 Then
+        If lstListView.Items.Count = 0 And DialogResult = DialogResult.None Then
             MsgBox("該当する交換情報ファイルは存在しません。", MsgBoxStyle.Exclamation, Me.Text)
         End If
         Exit Sub

@@ -124,6 +124,20 @@ Public Class EntryImportTests
         Assert.IsFalse(File.Exists(Path.Combine(strDir.Replace("\", "/"), "HDEL01.csv")))
     End Sub
 
+    ' --- 起動（H ユーザ、出力フォルダが空）: NAAG00 の起動処理は NAAG31 を開いてすぐ閉じ、メッセージなしで本画面に戻る
+    <Test>
+    Public Sub Start_HUserEmptyFolder_ReachesMainWindowWithoutBox()
+        StartAs("H00002345678")
+        NAAP01.g_lngPGKousin_SW = 0
+        NAAP01.g_lngRefresh_SW = 1
+        Forms.NAAG00.tvTreeView.Nodes.Clear()
+        Forms.NAAG00.tvTreeView.SelectedNode = Forms.NAAG00.tvTreeView.Nodes.Add("R1C1M1", "R1C1M1")
+        CallHandler(Forms.NAAG00, "NAAG00_Activated")
+        Assert.AreEqual(1, NAAP01.g_lngPGKousin_SW)
+        Assert.AreEqual(0, NAAP01.intMessageShowK)
+        Assert.IsEmpty(m_Box.Texts)
+    End Sub
+
     ' --- コントロールレコードの読込
     <TestCase(CTL_S, True)>
     <TestCase("1,00001,01,20250101,S11,234567,X,56,2,202501", False)>
