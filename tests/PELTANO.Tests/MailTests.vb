@@ -152,6 +152,8 @@ Public Class MailTests
             Assert.AreEqual("●", Scalar("SELECT N0010_NEWMAILKBN FROM N0010_DENSOTBL WHERE N0010_DENBNSBT='" & sbt & "'"), sbt)
         Next
         Assert.AreEqual("3", Scalar("SELECT N0010_ANSERKBN FROM N0010_DENSOTBL WHERE N0010_DENBNSBT='61'"))
+        Assert.AreEqual({"お知らせ", "本文" & vbCrLf}, {Scalar("SELECT N0010_TEXTSUBJECT FROM N0010_DENSOTBL WHERE N0010_DENBNSBT='71'"),
+            Scalar("SELECT N0010_TEXT FROM N0010_DENSOTBL WHERE N0010_DENBNSBT='71'")})
         Dim strKakuNo As String = Scalar("SELECT N0010_KAKUNO FROM N0010_DENSOTBL WHERE N0010_DENBNSBT='61'")
         FileAssert.Exists(AppDir & "/System/MailData/" & NAAP01.g_strOwnNo & "/R_Mail/R_" & strKakuNo & "/Files/KEKKA.zip")
         Assert.AreEqual("1", Scalar("SELECT N0005_ACCKBN FROM N0005_SENDTBL WHERE N0005_SEIRNO='" & strSeirNo & "'"))

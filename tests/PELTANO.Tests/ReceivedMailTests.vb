@@ -43,7 +43,7 @@ Public Class ReceivedMailTests
         m_Seq += 1
         Dim strKakuNo As String = NAAP01.g_strOwnNoSeq & "24001" & m_Seq.ToString("0000")
         Directory.CreateDirectory(MailDir(strKakuNo) & "/Files")
-        File.WriteAllText(MailDir(strKakuNo) & "/body.txt", strBody)
+        File.WriteAllText(MailDir(strKakuNo) & "/body.txt", strBody, Text.Encoding.GetEncoding(932))     ' 受信処理と同じく Shift_JIS
         For Each kv In files
             File.WriteAllBytes(MailDir(strKakuNo) & "/Files/" & kv.Key, kv.Value)
         Next
