@@ -220,11 +220,12 @@ Namespace ADODB
             End Get
         End Property
 
-        ''' <summary>The database file's full path, written with "\" (the callers cut the folder at the last "\").</summary>
+        ''' <summary>The database file's full path, written with "\" after its first character (the callers cut the folder
+        ''' at the last "\"; a leading "/" keeps it absolute, as a drive letter does on Windows).</summary>
         Public ReadOnly Property DefaultDatabase As String
             Get
                 CheckOpen()
-                Return _file.Replace("/"c, "\"c)
+                Return _file.Substring(0, 1) & _file.Substring(1).Replace("/"c, "\"c)
             End Get
         End Property
 

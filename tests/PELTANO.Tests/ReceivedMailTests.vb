@@ -197,6 +197,20 @@ Public Class ReceivedMailTests
         Assert.AreEqual("https://127.0.0.1/info/", SHDocVw.InternetExplorer.LastUrl)
     End Sub
 
+    ' 高額合算(H)ユーザの帳票印刷: エントリー機能（DSN N_KEntryDB のフォルダ）の NKC41.exe に List\NAAWK を渡す
+    <Test>
+    Public Sub J23_HUserPrint_StartsNKC41OfEntryFolder()
+        Login("H00001234567")
+        Receive61(PWD)
+        NAAP01.g_lngPrintSW = 1
+        NAAP01.g_IngTreeFromFlag = 1        ' NAAG00 が審査結果の行から開くとき
+        Dim frm = OpenForm("NAAG21", "R1C3M1")
+        frm._optKinou_2.Checked = True
+        File.Delete(AppDir & "/NKA01/stand-in.log")
+        Assert.AreEqual("", Run(frm, "cmdGoRun_Click"))
+        Assert.IsTrue(StandInLog(AppDir & "/NKA01/stand-in.log", "NKC41.exe " & frm.txtOutFile.Text))
+    End Sub
+
     ' 審査印刷情報(81): PDF・xcp・送付状 xml の zip を AES で
     Private Function Receive81() As String
         Return Receive("transmit contact", "審査印刷情報" & vbCrLf, New Dictionary(Of String, Byte()) From {
