@@ -284,7 +284,7 @@ Partial Class NAAG10
         Me.cmdG14FileAdd.Cursor = System.Windows.Forms.Cursors.Default
         Me.cmdG14FileAdd.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.cmdG14FileAdd.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.cmdG14FileAdd.Location = New System.Drawing.Point(152, 23)
+        Me.cmdG14FileAdd.Location = New System.Drawing.Point(288, 23)
         Me.cmdG14FileAdd.Name = "cmdG14FileAdd"
         Me.cmdG14FileAdd.Size = New System.Drawing.Size(129, 25)
         Me.cmdG14FileAdd.TabIndex = 2
