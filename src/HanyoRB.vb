@@ -223,5 +223,15 @@ Module HanyoRB
     End Sub
     '2020.10.29 Modify End
 
+    ''' <summary>
+    ''' The folder number may have been used by a mail that was not stored, so its body and
+    ''' attachments are removed before the next mail is written to g_strRcvPath.
+    ''' </summary>
+    Public Sub ClearRcvFolder()
+        System.IO.File.Delete(g_strRcvPath & "\body.txt")
+        For Each strOldFile As String In System.IO.Directory.GetFiles(g_strRcvPath & "\Files\")
+            System.IO.File.Delete(strOldFile)
+        Next strOldFile
+    End Sub
 
 End Module

@@ -339,9 +339,9 @@ HanyoRG_Pop_UidlDone_ERR:
         g_blnMailHeadDoneSW = False
 
         ' The folder number has four digits. The check runs for every message against the total
-        ' count, and the sum grows as each stored mail advances g_lngKakuSeq. For example, with
+        ' count, less the mails already stored this run, which advanced g_lngKakuSeq. For example, with
         ' g_lngKakuSeq 9990 and 15 mails, 10005 is over 9999 and the run stops on the first mail.
-        If g_lngKakuSeq + g_lngMailMany > 9999 Then
+        If g_lngKakuSeq + g_lngMailMany - g_lngMailSeq > 9999 Then
 
 
             g_bCancelRetr = True
@@ -540,6 +540,8 @@ HanyoRG_Pop_MailHeadNext_ERR:
             ' sleep after each failure.
             For i = 0 To g_lngRetryCnt_HanyoRB
 
+                Err.Clear()
+                ClearRcvFolder()
                 FileOpen(g_intBodyFfn, g_strRcvPath & "\body.txt", OpenMode.Binary, , , -1)
                 If Err.Number = 0 Then
 
@@ -633,6 +635,7 @@ HanyoRG_Pop_MimeDataFirst_ERR:
 
                         ' FileMode.Create overwrites an existing file, so of two attachments with
                         ' the same name only the last is kept.
+                        Err.Clear()
                         Using fs As New IO.FileStream(strFilePath, IO.FileMode.Create)
                             mailAttachment.GetContentStream.CopyTo(fs)
                             fs.Close()
@@ -705,6 +708,7 @@ HanyoRG_Pop_MimeDataNext_ERR:
 
             For i = 0 To g_lngRetryCnt_HanyoRB
 
+                Err.Clear()
                 FilePut(g_intBodyFfn, g_strBodyBuff)
                 If Err.Number = 0 Then
 
@@ -720,6 +724,8 @@ HanyoRG_Pop_MimeDataNext_ERR:
 
                 strLogMsg = "ファイル追加時エラー(本文用) Subject:" & g_strSubject & " X-IFArea:" & g_strIFArea
                 AddErrLogMsg(strLogMsg)
+                FileClose(g_intBodyFfn)
+                s_TextFlag = "OFF"
                 g_intBodyFfn = -1
                 g_blnMailErrSW = True
 
