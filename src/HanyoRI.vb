@@ -272,7 +272,7 @@ Friend Class HanyoRI
             m_strSubject = popMessage.Message.Subject
 
             strFieldName = "Subject"
-            AddTraceLogMsg(conFncName, "intId=" & popMessage.Id.ToString & " , strFieldName=" & strFieldName & " , strFieldValue=" & g_strSubject)
+            AddTraceLogMsg(conFncName, "intId=" & popMessage.Id.ToString & " , strFieldName=" & strFieldName & " , strFieldValue=" & m_strSubject)
 
             m_strDate = popMessage.Message.Headers.GetValue("date")
 
