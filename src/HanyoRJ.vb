@@ -597,6 +597,7 @@ Friend Class HanyoRJ
 				For lngRtyCnt = 0 To g_lngRetryCnt_HanyoRB
 					Try 
 						
+						HanyoRB.ClearRcvFolder()
 						FileOpen(g_intBodyFfn, g_strRcvPath & "\body.txt", OpenMode.Binary)
 						Exit For
 						
