@@ -49,8 +49,8 @@ Friend Class NAAG01
         ' handler below shows the message.
         txtKakuNo.Text = NAAG00.lstListView.FocusedItem.SubItems(13).Text
         txtSeirNo.Text = NAAG00.lstListView.FocusedItem.SubItems(13).Text
-        ' The type code is forced to "21" here, so on first load every path below takes the S_Mail
-        ' branch until a row click reads the real code.
+        ' The type code starts as "21" here and is replaced below by the code of the row whose
+        ' 管理番号 matches txtKakuNo.
         txtDenbnSbt.Text = "21"
 
         With lstListView
@@ -138,6 +138,7 @@ Friend Class NAAG01
                     ' boxes; if none matches, they stay empty.
                     If txtKakuNo.Text = L_QMailTblData(L_Idx).strTblKakuNo Then
                         Item.Selected = True
+                        txtDenbnSbt.Text = L_QMailTblData(L_Idx).strTblDenbnSbt
                         txtNGErrorCD.Text = L_QMailTblData(L_Idx).strTblNGErrorCD
                         txtNGErrorIF.Text = L_QMailTblData(L_Idx).strTblNGErrorIF
                     Else
