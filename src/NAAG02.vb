@@ -161,6 +161,7 @@ Friend Class NAAG02
             Else
                 g_intEncSuccessFlg = 0
                 MsgBox("未復号化ファイル件数 " & g_lngNoEncFileCount & "件中、" & intFileCount & "件の復号化処理を行いました。" & vbCrLf & "残り " & g_lngNoEncFileCount - intFileCount & "件は未処理です。" & vbCrLf & vbCrLf & "再度、正しいパスワードを入力し実行して下さい。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, Me.Text)
+                Exit Sub
             End If
 
         Else
