@@ -218,6 +218,10 @@ Friend Class NAAG10
 
         '例外処理
 ErrorHandler:
+        MsgBox("NAAG10(DenbnSBT_Set)でエラーが発生しました。" + vbNewLine + vbNewLine + _
+               " Code=" + CStr(Err.Number) + vbNewLine + _
+               " Reason=" + Err.Description, MsgBoxStyle.Critical, Me.Text)
+        If RecordSet.State <> ObjectStateEnum.adStateClosed Then RecordSet.Close()
 
     End Sub
 
@@ -1747,6 +1751,8 @@ ErrorHandler:
             ' 1.
             strBase = Split(strRow, ",", , CompareMethod.Text)
             If strBase.Length <> CONST_FIELD_COUNT_SENDTEST Then
+                oImport.Close()
+                oExport.Close()
                 Return 1 'レコード桁数エラー
             End If
             ' With 12 fields, index 11 is replaced.
