@@ -202,10 +202,10 @@ Friend Class NAAG20
 				' Errors from the delete are suppressed here so that one failing folder does not
 				' jump to the common handler and skip the folders after it.
 				objScrCtrl.DeleteFolder(strWinFolder, True) 'フォルダ削除
-				On Error GoTo cmdGoRun_Click_Err
 				
 				' I/O待ちエラー処理
 				If Err.Number() <> 0 And Err.Number <> 76 Then MsgBox("フォルダの削除ができません。" & vbCrLf & vbCrLf & " Folder=" & strWinFolder & vbCrLf & " Code=" & CStr(Err.Number()) & vbCrLf & " Reason=" & Err.Description(), MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, Me.Text)
+				On Error GoTo cmdGoRun_Click_Err
 				
 			Next 
 			
@@ -224,16 +224,17 @@ Friend Class NAAG20
 			On Error Resume Next
 			
 			objScrCtrl.DeleteFolder(strWinFolder, True)
-			On Error GoTo cmdGoRun_Click_Err
 			' I/O待ちエラー処理
 			If Err.Number() <> 0 And Err.Number() <> 76 Then
 				' In the single-folder case a failed delete is reported and the form still closes,
 				' because the database rows are already deleted by this point.
 				MsgBox("フォルダの削除ができません。" & vbCrLf & vbCrLf & " Folder=" & strWinFolder & vbCrLf & " Code=" & CStr(Err.Number()) & vbCrLf & " Reason=" & Err.Description(), MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, Me.Text)
+				On Error GoTo cmdGoRun_Click_Err
 				Me.Enabled = True
 				Me.Close()
 				Exit Sub
 			End If
+			On Error GoTo cmdGoRun_Click_Err
 			
 			Me.Enabled = True
 			Me.Close()
