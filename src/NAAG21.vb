@@ -676,7 +676,7 @@ ErrorHandler:
 						FileSystemObject.DeleteFile(strCsvFile, True)
 					End If
 				Else
-					If strFile <> "" Then
+					If strFile <> "" And _optKinou_0.Checked Then
 						'2011.03.03　txtOutFile.Text
 						strCsvFile = strCsvOut & "\" & strFile
 
