@@ -65,6 +65,8 @@ Friend Class NAAG23
 NAAG23_Load_Err: 
 		strMsg = "NAAG23(Form_Load)でエラーが発生しました。" & vbCrLf & vbCrLf & " Code=" & VB.Err.Number & vbCrLf & " Reason=" & Err.Description
 		MsgBox(strMsg, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, Me.Text)
+		On Error Resume Next
+		txtTS.Close()
 		
 	End Sub
 
