@@ -155,6 +155,7 @@ Err_Renamed:
                         ' first 3 characters plus characters 12 to 16. Example:
                         ' "abc_123456_78901.pdf" is saved as "abc78901.pdf". Any other name keeps
                         ' its own name.
+                        RST = False
                         If Len(strCopyFileName) = 20 Then
                             If "_" <> Mid(strCopyFileName, 4, 1) Then
                                 RST = True
