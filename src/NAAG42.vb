@@ -53,6 +53,13 @@ Module NAAG42
                 objText.Close()
                 Exit For
             Catch ex As Exception
+                If objText IsNot Nothing Then
+                    Try
+                        objText.Close()
+                    Catch
+                    End Try
+                    objText = Nothing
+                End If
                 If intLoopCnt = g_lngRetryCnt - 1 Then
                     Cursor.Current = Cursors.Default
                     strMsg = "NAAG42(ログファイル書き込み)でエラーが発生しました。" & vbCrLf & vbCrLf & " Code=" & Err.Number & vbCrLf & " Reason=" & Err.Description
