@@ -145,6 +145,13 @@ Friend Class NAAG43
                     ' Stops after the first successful write so the text is not appended twice.
                     Exit For
                 Catch ex As Exception
+                    If objStreamW IsNot Nothing Then
+                        Try
+                            objStreamW.Close()
+                        Catch
+                        End Try
+                        objStreamW = Nothing
+                    End If
                     ' Only the last attempt shows an error. Earlier failures wait
                     ' g_lngRetrySleepTime and try again.
                     If intIdx = g_lngRetryCnt - 1 Then
