@@ -457,6 +457,9 @@ FTP_END:
 ERR_RTN:
         Dim sMSG As String
         sMSG = "NAAG60(cmdRecieve_Click)でエラーが発生しました。" & vbCrLf & vbCrLf & " Code=" & CStr(Err.Number) & vbCrLf & " Reason=" & Err.Description
+        bOnIdle = False
+        FTP.DisConnect()
+        bFtpErr = False
         Call Lsub_LogWrite("ftp.log")
         Me.Enabled = True
         cmdRecieve.Enabled = False 'エントリ名にシークレットが無かったときに起動するため
