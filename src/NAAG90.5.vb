@@ -239,7 +239,7 @@ TabControl1_SelectedIndexChanged_Error:
 			' WritePrivateProfileString returns 0 on failure. Each key is written separately, so a
 			' failure part-way leaves the earlier keys written and their globals already updated.
 			If lngRtn = 0 Then
-				lngErrCode = Err.Number
+				lngErrCode = Err.LastDllError
 				strErrMsg = "特別徴収における受付チェックを実施有無の更新に失敗しました"
 				Return False
 			Else
@@ -251,7 +251,7 @@ TabControl1_SelectedIndexChanged_Error:
 			lngRtn = WritePrivateProfileString("Option InformationN", "ListCount", txtErrListCnt.Text, strIniFile) ''日本語対応
 
 			If lngRtn = 0 Then
-				lngErrCode = Err.Number
+				lngErrCode = Err.LastDllError
 				strErrMsg = "特別徴収におけるエラーリスト出力件数の更新に失敗しました"
 				Return False
 			Else
@@ -263,7 +263,7 @@ TabControl1_SelectedIndexChanged_Error:
 			lngRtn = WritePrivateProfileString("Option InformationN", "HanteiDate", txtHanteiDays.Text, strIniFile) ''日本語対応
 
 			If lngRtn = 0 Then
-				lngErrCode = Err.Number
+				lngErrCode = Err.LastDllError
 				strErrMsg = "特別徴収における作成年月日の判定日数の更新に失敗しました"
 				Return False
 			Else
