@@ -824,7 +824,7 @@ FormLoad_ERR:
         Dim strEncPassword As String
         Dim strMsg As String
         Dim ret As Boolean
-        Dim sb As New System.Text.StringBuilder   'StringBuilderインスタンス生成
+        Dim sb As New System.Text.StringBuilder(512)   'StringBuilderインスタンス生成
 
 
         On Error GoTo cmdGo_Read_ERR
@@ -942,20 +942,20 @@ FormLoad_ERR:
                 'CHANGE START 2016/3/23
                 '【独立なし】データ送信用メールアドレス　K_Domainに基づいてコンボボックス選択を行う 
                 If VB.Left(strUserID, 1) = "K" Or VB.Left(strUserID, 1) = "H" Or VB.Left(strUserID, 1) = "F" Or VB.Left(strUserID, 1) = "J" Then
-                    ' The indexes set here are 0, 1 and 2 whatever the value of
-                    ' g_lngKaigoSysDispFlag. IDs starting with other letters leave the system
+                    ' The T/S and N indexes follow the layout chosen by g_lngKaigoSysDispFlag.
+                    ' IDs starting with other letters leave the system
                     ' combo unchanged.
                     cmbSystem.SelectedIndex = 0
 
                     iTmpReturnCode = GetPrivateProfileInt("Display Flag", "EncDispFlag", 0, My.Application.Info.DirectoryPath & "\N_Denso.ini")
 
                 ElseIf VB.Left(strUserID, 1) = "T" Or VB.Left(strUserID, 1) = "S" Then
-                    cmbSystem.SelectedIndex = 1
+                    cmbSystem.SelectedIndex = If(g_lngKaigoSysDispFlag = 0, 0, 1)
 
                     iTmpReturnCode = GetPrivateProfileInt("Display Flag", "EncDispFlagS", 0, My.Application.Info.DirectoryPath & "\N_Denso.ini")
 
                 ElseIf VB.Left(strUserID, 1) = "N" Then
-                    cmbSystem.SelectedIndex = 2
+                    cmbSystem.SelectedIndex = If(g_lngKaigoSysDispFlag = 0, 1, 2)
 
                     iTmpReturnCode = GetPrivateProfileInt("Display Flag", "EncDispFlagN", 0, My.Application.Info.DirectoryPath & "\N_Denso.ini")
 
@@ -1614,10 +1614,10 @@ cmdGoRun_ERR:
                 intDelimitedPos = InStr(1, objArrySet(intLoopCnt), "=", CompareMethod.Text)
                 intDelimitedPos = intDelimitedPos - 1    'ひとつ手前の文字位置を求める
                 strDataSet = objArrySet(intLoopCnt)
-                ' This is a case-insensitive substring search over the whole "key=value" line, so
-                ' a match can come from either the key or the value. The first match wins.
+                ' This is a case-insensitive comparison with the whole value right of "=", so
+                ' only an entry whose code equals the given one matches. The first match wins.
                 intFindPoint = InStr(1, strDataSet, sp_keyname, CompareMethod.Text)
-                If intFindPoint > 0 Then
+                If intFindPoint > 0 AndAlso StrComp(Trim(Mid(strDataSet, intDelimitedPos + 2)), sp_keyname, CompareMethod.Text) = 0 Then
                     funcFindList_cmbSyozoku = intLoopCnt
                     Exit For
                 End If
