@@ -6,9 +6,9 @@ Imports ADODB
 Friend Class NAAG92
 	Inherits System.Windows.Forms.Form
 	''' <summary>
-	''' Highest code read from the database, then advanced once per definition read from the
-	''' settings file. It stays empty when no rows exist. Asc of an empty string then raises, so the
-	''' settings read ends with nothing listed.
+	''' Highest code read from the database. Each settings read advances a local copy once per
+	''' definition. It stays empty when no rows exist, and the settings read then starts at the
+	''' bottom of the range.
 	''' </summary>
 	Dim m_DenbSbt_Last_Code As String
 	
@@ -92,9 +92,12 @@ Friend Class NAAG92
 		Loop 
 		
 		rs.Close()
+		Exit Sub
 		
-' Any error ends the load silently, and rows already added stay in the list.
+' Any error ends the load with a message, and rows already added stay in the list.
 DB_ERR: 
+		If rs IsNot Nothing AndAlso rs.State <> ObjectStateEnum.adStateClosed Then rs.Close()
+		MsgBox(Err.Description, , Me.Text)
 	End Sub
 	
 	Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
@@ -116,12 +119,14 @@ DB_ERR:
 		Dim GlobalIniFile As String
 		Dim IniHeading As String
 		Dim NewDenbSbtCode As String
+		Dim LastCode As String
 		On Error GoTo DB_ERR
 		NewDenbSbtCode = ""
+		LastCode = m_DenbSbt_Last_Code
 		GlobalIniFile = "C:\PELTANO\PELTANO\NoboriDenbSbt.ini"
 		
-		' m_DenbSbt_Last_Code is not reset here, so reading again continues numbering after the
-		' codes assigned by the previous read.
+		' Each read numbers from m_DenbSbt_Last_Code, so reading again assigns the same codes as
+		' the previous read.
 		lstListAddView.Items.Clear()
 		
 		' Sections Nobori_DenbSbt_1 to _10 are read in order. The first section with an empty
@@ -151,19 +156,22 @@ DB_ERR:
 			
 			' Only the second character of the code advances. '9' (57) rolls over to 'a', 'z'
 			' (122) means the range is full, and anything else steps to the next character, so
-			' "35" becomes "36" and "39" becomes "3a". On the full-range branch NewDenbSbtCode
-			' keeps its previous value.
-			If Asc(Mid(m_DenbSbt_Last_Code, 2)) = 57 Then
+			' "35" becomes "36" and "39" becomes "3a". On the full-range branch the read ends.
+			' An empty last code starts at the bottom of the range.
+			If LastCode = "" Then
+				NewDenbSbtCode = "31"
+			ElseIf Asc(Mid(LastCode, 2)) = 57 Then
 				NewDenbSbtCode = "3a"
 			Else
-				If Asc(Mid(m_DenbSbt_Last_Code, 2)) = 122 Then
+				If Asc(Mid(LastCode, 2)) = 122 Then
 					MsgBox("コード設定領域がありません", , Me.Text)
+					Exit Sub
 				Else
-					NewDenbSbtCode = "3" & Chr(Asc(Mid(m_DenbSbt_Last_Code, 2)) + 1)
+					NewDenbSbtCode = "3" & Chr(Asc(Mid(LastCode, 2)) + 1)
 				End If
 			End If
 			' Chains the assignment so consecutive sections get consecutive codes.
-			m_DenbSbt_Last_Code = NewDenbSbtCode
+			LastCode = NewDenbSbtCode
 			
 			' The item text is the section number from the settings file, not the row count.
 			NewItem = lstListAddView.Items.Add(CStr(Index))
