@@ -216,6 +216,7 @@ Public Class NAAGWT
                 objRec.Close()
                 Return -1          'テーブル存在なし
             End If
+            objRec.Close()
 
             ' Only the row with the latest release date is used.
             strSQL = "SELECT TOP 1 * FROM N9010_VERSIONTBL ORDER BY N9010_RELEASEDATE DESC"
@@ -263,13 +264,13 @@ Public Class NAAGWT
             Cursor = System.Windows.Forms.Cursors.Default
             Me.Dispose()
             MsgBox("UpDate.datファイルが存在しません。", vbCritical, "伝送通信ソフト")
-            Exit Sub
+            End
         End If
 
         ' The batch is rebuilt on every run from the current template.
         intRet = NAAP01_Create_BAT_File()
         If intRet = False Then
-            Exit Sub
+            End
         End If
 
         ' Old logs are deleted so that end.log and Err.log read afterwards come only from this
@@ -296,7 +297,7 @@ Public Class NAAGWT
             MsgBox("バッチ実行処理でエラーが発生しました。" & vbCrLf & vbCrLf & _
                    " Code=" & intErrCode & vbCrLf & _
                    " Reason=" & strRetMsg, vbCritical, "伝送通信ソフト")
-            Exit Sub
+            End
         End If
         Exit Sub
 
@@ -306,6 +307,7 @@ ERR_JUMP:
         MsgBox("PELTANO(NAAP01_Before_Run_Setup)でエラーが発生しました。" & vbCrLf & vbCrLf & _
                " Code=" & Err.Number & vbCrLf & _
                " Reason=" & Err.Description, vbCritical, "伝送通信ソフト")
+        End
     End Sub
 
     ''' <summary>
@@ -332,10 +334,10 @@ ERR_JUMP:
         While Not EOF(intSoftFile)
             strReadLine = LineInput(intSoftFile)
             Do While InStr(1, strReadLine, PELTANO_CNSUPDATEDIR, vbTextCompare) > 0
-                strReadLine = Replace(strReadLine, PELTANO_CNSUPDATEDIR, g_strAppPath)
+                strReadLine = Replace(strReadLine, PELTANO_CNSUPDATEDIR, g_strAppPath, , , CompareMethod.Text)
             Loop
             Do While InStr(1, strReadLine, PELTANO_CNSINSTALLDIR, vbTextCompare) > 0
-                strReadLine = Replace(strReadLine, PELTANO_CNSINSTALLDIR, My.Application.Info.DirectoryPath)
+                strReadLine = Replace(strReadLine, PELTANO_CNSINSTALLDIR, My.Application.Info.DirectoryPath, , , CompareMethod.Text)
             Loop
             PrintLine(intBatFile, strReadLine)
         End While
