@@ -511,6 +511,7 @@ DB_ERROR:
                     If PELTANO_SearchArcFile(strDecFile, lngArchiveCnt, strExeCSV, strArchiveCsvFile, strErrMsg) = False Then
                         strSinsaYMArea = Nothing
                         lngSinsaFileNumArea = Nothing
+                        g_strCsvFile = New String() {}
 
                     Else
                         '請求年月、一連番号を編集するためにセットしなおす
@@ -540,8 +541,7 @@ DB_ERROR:
                         ' g_strCsvFile must be set before NAAP01_DensoTbl_AnserKbn_Update runs,
                         ' because that function reads it for user IDs starting with "A". After
                         ' this assignment it is the same array object as strArchiveCsvFile. When
-                        ' the archive search fails, it keeps whatever an earlier file or caller
-                        ' left in it.
+                        ' the archive search fails, it is set to an empty array.
                         g_strCsvFile = strArchiveCsvFileName
 
                     End If
@@ -614,9 +614,9 @@ CTL_ERR:
         '異常終了メッセージ表示
         MsgBox(strMsg, MsgBoxStyle.Critical, NAA_MSG_ID)
 
-        ' bResult holds the result of the last table update. An error raised after a successful
-        ' update, for example in CopyFile, therefore still returns True.
-        Return bResult
+        ' Any error raised here, even after a successful table update, for example in CopyFile,
+        ' returns False.
+        Return False
 
     End Function
 
