@@ -58,6 +58,7 @@ Partial Module NAAP01
         If Not (Left(strUserID, 1) <> "T" And Left(strUserID, 1) <> "S" And Left(strUserID, 1) <> "N" _
            And Left(strUserID, 1) <> "A" And Left(strUserID, 1) <> "B") Or Left(strUserID, 1) = "C" Then
             If Mid$(strUserID, 2, 4) <> "0000" Then
+                lngErrCode = -1
                 strErrMsg = "ユーザＩＤに誤りがあります。"
                 Exit Function
             End If
@@ -101,7 +102,8 @@ Partial Module NAAP01
                 Exit Function
             End If
             '定期接続利用する設定かつ、自動応答秒数が半角数字でない場合
-            If strUseAutoRCV = "0" And Len(strAutoRcvTerm) <> System.Text.Encoding.Default.GetByteCount(strAutoRcvTerm) Then
+            If strUseAutoRCV = "0" And (Len(strAutoRcvTerm) <> System.Text.Encoding.Default.GetByteCount(strAutoRcvTerm) _
+                OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strAutoRcvTerm, "^[0-9]+$")) Then
                 lngErrCode = -1
                 strErrMsg = NAA_UIMessageResource.GetInstance.GetUIMessage("E115").GetMessage
                 Exit Function
