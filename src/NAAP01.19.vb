@@ -520,6 +520,14 @@ ErrorHandle:
         lngErrCode = Err.Number
         strErrMsg = Err.Description
 
+        On Error Resume Next
+
+        If objRs.State <> ADODB.ObjectStateEnum.adStateClosed Then
+            objRs.CancelUpdate()
+            objRs.Close()
+        End If
+        g_objADOCn.RollbackTrans()
+
     End Function
 
     ''' <summary>
@@ -575,6 +583,14 @@ ErrorHandle:
         NAAP01_N9020_YOBI4_Update = False
         lngErrCode = Err.Number
         strErrMsg = Err.Description
+
+        On Error Resume Next
+
+        If objRs.State <> ADODB.ObjectStateEnum.adStateClosed Then
+            objRs.CancelUpdate()
+            objRs.Close()
+        End If
+        g_objADOCn.RollbackTrans()
 
     End Function
     ''' <summary>

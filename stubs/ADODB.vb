@@ -550,6 +550,17 @@ Namespace ADODB
             _deleted = True
         End Sub
 
+        ''' <summary>Drops the pending AddNew or edit.</summary>
+        Public Sub CancelUpdate()
+            CheckOpen()
+            If _edit = 2 Then
+                _rows.RemoveAt(_pos)
+                _rowIds.RemoveAt(_pos)
+            End If
+            _edit = 0
+            _buf = Nothing
+        End Sub
+
         ''' <summary>An edit not yet written by Update is dropped.</summary>
         Public Sub Close()
             CheckOpen()
