@@ -487,7 +487,7 @@ MainErrHandle:
         End If
 
         '2016.09.（NPA01)対応 START--------------
-        strMakeFolder = System.IO.Path.Combine(My.Application.Info.DirectoryPath, NAAP01_DIR_DOWNLOAD, NAAP01_SOFT_EXENAME(6))
+        strMakeFolder = System.IO.Path.Combine(My.Application.Info.DirectoryPath, NAAP01_DIR_DOWNLOAD, NAAP01_SOFT_EXENAME(6)) & "\"
         boRetCode = MakeSureDirectoryPathExists(strMakeFolder)
         If boRetCode = False Then
             lngErrCode = Err.LastDllError
@@ -496,7 +496,7 @@ MainErrHandle:
         End If
         '2016.09.（NPA01)対応 E N D----------------
         '2018.04.障害者総合支援対応 START--------------
-        strMakeFolder = System.IO.Path.Combine(My.Application.Info.DirectoryPath, NAA_USE_FILEPH_IN)
+        strMakeFolder = System.IO.Path.Combine(My.Application.Info.DirectoryPath, NAA_USE_FILEPH_IN) & "\"
         boRetCode = MakeSureDirectoryPathExists(strMakeFolder)
         If boRetCode = False Then
             lngErrCode = Err.LastDllError
@@ -504,7 +504,7 @@ MainErrHandle:
             Return False
         End If
 
-        strMakeFolder = System.IO.Path.Combine(My.Application.Info.DirectoryPath, NAA_USE_FILEPH_OUT)
+        strMakeFolder = System.IO.Path.Combine(My.Application.Info.DirectoryPath, NAA_USE_FILEPH_OUT) & "\"
         boRetCode = MakeSureDirectoryPathExists(strMakeFolder)
         If boRetCode = False Then
             lngErrCode = Err.LastDllError
@@ -512,7 +512,7 @@ MainErrHandle:
             Return False
         End If
 
-        strMakeFolder = System.IO.Path.Combine(My.Application.Info.DirectoryPath, NAA_USE_FILEPH_WORK)
+        strMakeFolder = System.IO.Path.Combine(My.Application.Info.DirectoryPath, NAA_USE_FILEPH_WORK) & "\"
         boRetCode = MakeSureDirectoryPathExists(strMakeFolder)
         If boRetCode = False Then
             lngErrCode = Err.LastDllError
@@ -520,7 +520,7 @@ MainErrHandle:
             Return False
         End If
 
-        strMakeFolder = System.IO.Path.Combine(My.Application.Info.DirectoryPath, NAA_USE_FILEPS_IN)
+        strMakeFolder = System.IO.Path.Combine(My.Application.Info.DirectoryPath, NAA_USE_FILEPS_IN) & "\"
         boRetCode = MakeSureDirectoryPathExists(strMakeFolder)
         If boRetCode = False Then
             lngErrCode = Err.LastDllError
@@ -528,7 +528,7 @@ MainErrHandle:
             Return False
         End If
 
-        strMakeFolder = System.IO.Path.Combine(My.Application.Info.DirectoryPath, NAA_USE_FILEPS_OUT)
+        strMakeFolder = System.IO.Path.Combine(My.Application.Info.DirectoryPath, NAA_USE_FILEPS_OUT) & "\"
         boRetCode = MakeSureDirectoryPathExists(strMakeFolder)
         If boRetCode = False Then
             lngErrCode = Err.LastDllError
@@ -536,7 +536,7 @@ MainErrHandle:
             Return False
         End If
 
-        strMakeFolder = System.IO.Path.Combine(My.Application.Info.DirectoryPath, NAA_USE_FILEPS_WORK)
+        strMakeFolder = System.IO.Path.Combine(My.Application.Info.DirectoryPath, NAA_USE_FILEPS_WORK) & "\"
         boRetCode = MakeSureDirectoryPathExists(strMakeFolder)
         If boRetCode = False Then
             lngErrCode = Err.LastDllError
