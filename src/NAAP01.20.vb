@@ -175,6 +175,8 @@ NAAP01_Update_N9020_ERR:
         strErrMsg = Err.Description
         NAAP01_Update_N9020 = False
         On Error Resume Next
+        g_objADOCn.RollbackTrans()
+        If RS.State <> Nothing Then RS.Close()
 
     End Function
 
@@ -314,7 +316,11 @@ NAAP01_Update_N9020_ERR:
         Dim blnReturnValue As Boolean
 
 
-        blnReturnValue = NDLC040.DecryptProc(P_cryPath, P_orgPath, P_Password, strErrorMessage, strFindName)
+        If (g_strAESFlag.Equals("1")) Then
+            blnReturnValue = NDLC050.DecryptProcAES(P_cryPath, P_orgPath, P_Password, strErrorMessage, strFindName)
+        Else
+            blnReturnValue = NDLC040.DecryptProc(P_cryPath, P_orgPath, P_Password, strErrorMessage, strFindName)
+        End If
 
 
         If blnReturnValue = False Then
@@ -334,7 +340,11 @@ NAAP01_Update_N9020_ERR:
         Dim blnReturnValue As Boolean
         Dim strErrorMessage As String = ""
 
-        blnReturnValue = NDLC040.EncryptProc(P_orgPath, P_cryPath, P_Password, strErrorMessage, strJobFile)
+        If (g_strAESFlag.Equals("1")) Then
+            blnReturnValue = NDLC050.EncryptProcAES(P_orgPath, P_cryPath, P_Password, strErrorMessage, strJobFile)
+        Else
+            blnReturnValue = NDLC040.EncryptProc(P_orgPath, P_cryPath, P_Password, strErrorMessage, strJobFile)
+        End If
 
         If blnReturnValue = False Then
             Return -1
@@ -578,7 +588,7 @@ NAAP01_Update_N9020_ERR:
             'エラー
             '-3
             RegOrderCheck = -3
-            intErrorCode = exp.Message.GetTypeCode
+            intErrorCode = exp.HResult
             strErrMsg = exp.Message
 
         End Try
@@ -630,7 +640,7 @@ NAAP01_Update_N9020_ERR:
 
             '処理日付の桁数チェック
             If strSyoriDate.Length <> 6 Or _
-                Char.IsNumber(strSyoriDate) = False Then
+                strSyoriDate.All(AddressOf Char.IsNumber) = False Then
                 Return False
             End If
 
@@ -666,15 +676,15 @@ NAAP01_Update_N9020_ERR:
             'データ種別の桁数チェック、全角文字チェック
             strDataSbt = Trim(STokiArray(4).ToString)
 
+            If Len(strDataSbt) >= 2 And Left(strDataSbt, 1) = Chr(34) And _
+                Right(strDataSbt, 1) = Chr(34) Then
+                strDataSbt = Mid(strDataSbt, 2, Len(strDataSbt) - 2)
+            End If
+
             If Len(strDataSbt) < 3 Then
                 strDataSbt = "???"
                 strDataSbtNm = "データ種別の桁数に誤りがあります。"
                 Exit Function
-            End If
-
-            If Left(strDataSbt, 1) = Chr(34) And _
-                Right(strDataSbt, 1) = Chr(34) Then
-                strDataSbt = Mid(strDataSbt, 2, Len(strDataSbt) - 2)
             End If
 
             ' With a multibyte system code page, a full-width character takes more bytes than
