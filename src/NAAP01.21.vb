@@ -57,7 +57,7 @@ Partial Module NAAP01
         strSyoriDate = strField1(10).ToString()
 
         ' 数値チェック
-        If strSyoriDate.Length <> 6 Or Not Char.IsNumber(strSyoriDate) Then
+        If strSyoriDate.Length <> 6 Or Not strSyoriDate.All(AddressOf Char.IsNumber) Then
             ' The date field must be exactly six characters.
             Exit Function
         End If
@@ -167,12 +167,14 @@ ErrProc:
 
         Dim objRs As New ADODB.Recordset
         Dim strSql As String
+        Dim blnTrans As Boolean = False
 
         On Error GoTo ErrProc
 
         ' Both normal paths end this transaction: commit after an insert, rollback when the row
         ' already exists.
         g_objADOCn.BeginTrans()
+        blnTrans = True
 
         ' The key is exe name, release date and sequence. Single quotes in the name are doubled.
         ' The escaped separators keep / and : literal whatever the culture, giving the #yyyy/MM/dd
@@ -210,6 +212,7 @@ ErrProc:
         Else
             g_objADOCn.RollbackTrans()
         End If
+        blnTrans = False
 
         objRs.Close()
         objRs = Nothing
@@ -223,6 +226,10 @@ ErrProc:
 ErrProc:
         intErrorCode = Err.Number
         strErrMsg = Err.Description
+        On Error Resume Next
+        objRs.CancelUpdate()
+        objRs.Close()
+        If blnTrans Then g_objADOCn.RollbackTrans()
         Exit Function
 
     End Function
