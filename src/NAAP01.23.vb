@@ -52,6 +52,7 @@ Partial Module NAAP01
                 ' N0010_YOBI2 = "1" is the written-out mark.
                 objRec.Fields("N0010_YOBI2").Value = "1"
                 objRec.Update()
+                objRec.Close()
 
                 g_objADOCn.CommitTrans()
 
@@ -65,6 +66,7 @@ Partial Module NAAP01
                 ' returned by the exception branch.
                 lngErrCode = -1
                 strErrMsg = "伝送メール情報(N0010_DENSOTBL)テーブルにキーが存在しません。"
+                objRec.Close()
                 g_objADOCn.RollbackTrans()
 
                 Return False
