@@ -33,6 +33,7 @@ Partial Module NAAP01
 			strDataSbt = "???"
 			strDataSbtNm = "コントロールレコードが存在しません。"
 			strConvUseKbn = "0"
+			objFileText.Close()
 			Return False
 		End If
 
@@ -76,20 +77,20 @@ Partial Module NAAP01
                     End If
                 End If
                 strDataSbt = Trim(strCsvRec(4))
-				' This length check counts any surrounding quotes, because they are only removed
-				' below.
+				' Surrounding quotes are removed before the length check.
+				If Len(strDataSbt) >= 2 And Left(strDataSbt, 1) = """" And Right(strDataSbt, 1) = """" Then
+					strDataSbt = Mid(strDataSbt, 2, Len(strDataSbt) - 2)
+				End If
+
 				If Len(strDataSbt) < 3 Then
 					strDataSbt = "???"
 					strDataSbtNm = "データ種別の桁数に誤りがあります。"
 					strConvUseKbn = "0"
 					Return False
 				End If
-
-				If Left(strDataSbt, 1) = """" And Right(strDataSbt, 1) = """" Then
-					strDataSbt = Mid(strDataSbt, 2, Len(strDataSbt) - 2)
-				End If
 			End If
 		Else
+			objFileText.Close()
 			'ファイル名の先頭3文字をデータ種別に設定
 			strDataSbt = Left(Mid(strDataFile, InStrRev(strDataFile, "\") + 1), 3)
         End If
@@ -174,7 +175,7 @@ ERR_Renamed:
         strDataFour = Trim(strCsvRec(0))
 		' Quotes are removed before the length check, so a quoted value such as "ABCD" still
 		' counts as four characters.
-		If Left(strDataFour, 1) = """" And Right(strDataFour, 1) = """" Then
+		If Len(strDataFour) >= 2 And Left(strDataFour, 1) = """" And Right(strDataFour, 1) = """" Then
 			strDataFour = Mid(strDataFour, 2, Len(strDataFour) - 2)
 		End If
 
