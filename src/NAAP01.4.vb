@@ -69,6 +69,7 @@ Module NAAP01
             strErrMsg = "伝送メール情報(N0010_DENSOTBL)テーブルに既に同一キーが存在します。"
             NAAP01_DensoTbl_Add = False
             g_objADOCn.RollbackTrans()
+            rsADO.Close()
             Exit Function
         End If
         rsADO.AddNew()                                  '新規レコード
@@ -150,6 +151,7 @@ Module NAAP01
                 strErrMsg = "送信結果情報(N0005_SENDTBL)テーブルに既に同一キーが存在します。"
                 NAAP01_DensoTbl_Add = False
                 g_objADOCn.RollbackTrans()
+                rsADO.Close()
                 Exit Function
             End If
             rsADO.AddNew()
@@ -324,6 +326,7 @@ Module NAAP01
                 strErrMsg = "送信結果情報(N0005_SENDTBL)テーブルにキーが存在しません。"
                 NAAP01_DensoTbl_Add = False
                 g_objADOCn.RollbackTrans()
+                rsADO.Close()
                 Exit Function
             End If
         End If
