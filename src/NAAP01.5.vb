@@ -64,7 +64,7 @@ Partial Module NAAP01
         strSQL = "SELECT * FROM N0010_DENSOTBL WHERE N0010_OWNNO='" & Replace(g_strOwnNo, "'", "''") & "' AND N0010_ANSERKBN='1' AND N0010_RECYCLEKBN='0' ORDER BY N0010_SRDATE;"
 
         ' All N0010 and N0005 updates of this run share one transaction, which is committed at the
-        ' end or rolled back in ProcErr. If a later step raises an error, the ANSERKBN='2' marks
+        ' end or on an attachment delete error, or rolled back in ProcErr. If a later step raises an error, the ANSERKBN='2' marks
         ' of mails already sent are undone, so those records are picked up again on the next run.
         g_objADOCn.BeginTrans()
         rsN0010_DensoTbl.Open(strSQL, g_objADOCn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
@@ -182,6 +182,14 @@ Partial Module NAAP01
                         '送信終了後、フォルダ内の添付ファイルを削除
                         If Not NAAP01_FileDeleteAll(attachmentsFolder, lngErrCode, strErrMsg) Then
                             ' The error code and message come from NAAP01_FileDeleteAll.
+                            g_objADOCn.CommitTrans()
+                            rsN0005_SendTbl.Close()
+                            rsN0010_DensoTbl.Close()
+                            If g_bSmtpConnect Then
+                                'Smtpログアウトを行う
+                                HanyoSG02_SmtpContact.Close()
+                                g_bSmtpConnect = False
+                            End If
                             Return -2
                         End If
                     End If
@@ -257,6 +265,14 @@ ProcErr:
 
         If rsN0010_DensoTbl.State <> ObjectStateEnum.adStateClosed Then
             rsN0010_DensoTbl.Close()
+        End If
+
+        If rsN0005_SendTbl.State <> ObjectStateEnum.adStateClosed Then
+            rsN0005_SendTbl.Close()
+        End If
+
+        If rsN1020.State <> ObjectStateEnum.adStateClosed Then
+            rsN1020.Close()
         End If
 
         If g_bSmtpConnect Then
