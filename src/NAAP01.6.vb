@@ -449,7 +449,7 @@ Partial Module NAAP01
                         ' for these users.
                         If Not NAAP01_FileDelete(strFPathNameTo, lngErrCode, strErrMsg) Then
                             MsgBox("ファイル削除処理でエラーが発生しました。" & vbNewLine & vbNewLine & " File=" & strFPathNameTo & vbNewLine & " Reason=" & strErrMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, NAA_MSG_ID)
-                            Exit Function
+                            Return -1
                         End If
                     End If
 
@@ -709,9 +709,11 @@ Partial Module NAAP01
             Else
                 strSeiriNo = Nothing
                 strDeleteNo = Nothing
-                ' Numeric types reaching here, such as "61" and "91", get answer "3"; this
-                ' replaces any value set earlier in this method.
-                strAnserKbn = "3"
+                ' Numeric types reaching here, such as "61" and "91", get answer "3" unless a
+                ' failed decryption has already set "6".
+                If strAnserKbn <> "6" Then
+                    strAnserKbn = "3"
+                End If
 
             End If
         End If

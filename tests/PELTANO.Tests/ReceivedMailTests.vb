@@ -116,7 +116,7 @@ Public Class ReceivedMailTests
     <Test>
     Public Sub J22_DecryptRetry_WrongThenRightPassword()
         Dim strKakuNo = Receive61("other999")
-        Assert.AreEqual("3", Field(strKakuNo, "N0010_ANSERKBN"))
+        Assert.AreEqual("6", Field(strKakuNo, "N0010_ANSERKBN"))
         ' NAAG00 が NAAG21 を開く前の AES 再復号: 登録パスワードでは復号できず「異常終了」
         Assert.IsTrue(NAAP01.NAAP01_AesExist_Check(strKakuNo))
         Assert.IsFalse(NAAP01.NAAP01_Aes_ReDecrypt(strKakuNo, "61"))
