@@ -149,7 +149,7 @@ Partial Module NAAP01
 
                 '回答 5~
                 '回答が必要な場合
-                If rsSQL.Fields("N1020_RETURNKBN").Value = "1" Then
+                If Not IsDBNull(rsSQL.Fields("N1020_RETURNKBN").Value) AndAlso rsSQL.Fields("N1020_RETURNKBN").Value = "1" Then
                     If .SubItems.Count > 5 Then
                         ' Only a reply flag of "1" counts as a reply being needed. Every other
                         ' value, including null, shows "無".
