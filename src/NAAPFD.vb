@@ -94,6 +94,9 @@ Module NAAPFD
     Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As Integer, ByVal wMsg As Integer,
                                     ByVal wParam As Integer, ByRef lParam As String) As Integer
 
+    Private Declare Function SendMessagePtr Lib "user32" Alias "SendMessageA" (ByVal hwnd As Integer, ByVal wMsg As Integer,
+                                    ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+
     ' === フォルダ選択ダイアログ ===
 
     ' === Declaration for SHBrowseForFolder ===
@@ -146,7 +149,7 @@ Module NAAPFD
 
                 ' wParam TRUE tells the dialog that lParam is a path string rather than an item
                 ' list.
-                Call SendMessage(hwnd, BFFM_SETSELECTION, API_TRUE, lpData)
+                Call SendMessagePtr(hwnd, BFFM_SETSELECTION, API_TRUE, lpData)
 
             Case BFFM_SELCHANGED    ' *** 選択変更時
 
