@@ -139,11 +139,10 @@ Public Class NAA_ResourceNotFoundException
     End Function
 
     ''' <summary>
-    ''' This property shadows rather than overrides, so the code suffix appears only when the
-    ''' exception is read through this type. Read through an Exception reference, it gives the base
-    ''' message.
+    ''' This property overrides the base message, so the code suffix appears whether the
+    ''' exception is read through this type or through an Exception reference.
     ''' </summary>
-    Public Overloads ReadOnly Property Message() As String
+    Public Overrides ReadOnly Property Message() As String
         Get
             Return MyBase.Message + "[コード：" + code + "]"
         End Get
