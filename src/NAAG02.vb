@@ -283,6 +283,7 @@ Friend Class NAAG02
                         If bolRet = False Then
                             strCdNew = ""
                             intFileCount = 0
+                            g_strCsvFile = New String() {}
                         Else
                             Dim testArry() As String
                             testArry = Split(Trim(strResultFiles(0)), "\")
