@@ -160,6 +160,22 @@ Public Class MailTests
         Assert.AreEqual(0, PopCount())
     End Sub
 
+    ' 保存されなかったメールが残した受信フォルダ（同じ管理番号）に、次のメールの本文・添付だけが入る
+    <Test>
+    Public Sub Receive_FolderLeftByUnstoredMail_HoldsOnlyTheNewMail()
+        Login()
+        Dim strKakuNo As String = "", lngErr As Integer, strMsg As String = ""
+        Assert.IsTrue(NAAP01.NAAP01_KakuNo_Get(strKakuNo, lngErr, strMsg), strMsg)
+        Dim strDir As String = AppDir & "/System/MailData/" & NAAP01.g_strOwnNo & "/R_Mail/R_" & strKakuNo
+        Directory.CreateDirectory(strDir & "/Files")
+        File.WriteAllText(strDir & "/body.txt", New String("x"c, 100))
+        File.WriteAllText(strDir & "/Files/old.txt", "old")
+        Deliver("Transmit Contact", {{"X-IFArea", "0000123456"}, {"X-IFContactType", "0"}}, body:="お知らせ" & vbCrLf & "本文")
+        Assert.AreEqual(0, NAAP01.NAAP01_MailRcv_Proc(lngErr, strMsg), strMsg)
+        Assert.AreEqual("本文" & vbCrLf, Scalar("SELECT N0010_TEXT FROM N0010_DENSOTBL WHERE N0010_KAKUNO='" & strKakuNo & "'"))
+        Assert.IsEmpty(Directory.GetFiles(strDir & "/Files"))
+    End Sub
+
     <Test>
     Public Sub AutoReceive_ContactArrives_CountedAndLogged()
         Login()
