@@ -197,6 +197,17 @@ Public Class ReceivedMailTests
         Assert.AreEqual("https://127.0.0.1/info/", SHDocVw.InternetExplorer.LastUrl)
     End Sub
 
+    ' 特別徴収(N)の形式変換: 解凍先の出力フォルダにある CSV 以外のファイルが残る
+    <Test>
+    Public Sub J23_NUserConvert_KeepsNonCsvEntries()
+        Login("N00001234567")
+        Receive61(PWD)
+        Dim frm = OpenForm("NAAG21", "R1C3M1")
+        frm._optKinou_1.Checked = True
+        Assert.AreEqual("", Run(frm, "cmdGoRun_Click"))
+        FileAssert.Exists(frm.txtOutFile.Text.Replace("\", "/") & "/S11_202406_00001.pdf")
+    End Sub
+
     ' 高額合算(H)ユーザの帳票印刷: エントリー機能（DSN N_KEntryDB のフォルダ）の NKC41.exe に List\NAAWK を渡す
     <Test>
     Public Sub J23_HUserPrint_StartsNKC41OfEntryFolder()
