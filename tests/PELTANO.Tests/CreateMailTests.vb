@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Windows.Forms
 
-' J11 新規ﾒｰﾙ作成 (NAAG10 登録), J13 ﾃｽﾄﾒｰﾙ作成 (NAAG12), J14 ﾒｰﾙ削除 (NAAG20) and the rules they
+' 新規ﾒｰﾙ作成 (NAAG10 登録), ﾃｽﾄﾒｰﾙ作成 (NAAG12), ﾒｰﾙ削除 (NAAG20) and the rules they
 ' rest on: 整理番号 (N1010), NAAP01_DensoTbl_Add, EncryptProc/DecryptProc.
 <TestFixture>
 Public Class CreateMailTests
@@ -63,7 +63,7 @@ Public Class CreateMailTests
     End Function
 
     <Test>
-    Public Sub J11_CsvDataMail_QueuedEncrypted_AsTheSendStepReadsIt()
+    Public Sub CsvDataMail_QueuedEncrypted_AsTheSendStepReadsIt()
         NAAP01.g_lngEncSW = 1
         Dim frm As NAAG10 = NewMail("データ送信")
         Dim strKakuNo As String = frm.txtSeirNo.Text
@@ -90,7 +90,7 @@ Public Class CreateMailTests
     End Sub
 
     <Test>
-    Public Sub J11_FixedLengthFile_SentAsCsv()
+    Public Sub FixedLengthFile_SentAsCsv()
         Dim frm As NAAG10 = NewMail("データ送信")
         frm.txtDataFile.Text = WorkFile("FIX.txt", "0000000001 1234567890 H11 202501" & vbCrLf & "0000000002 12         X   1     " & vbCrLf)
         frm.txtConvCsvFile.Text = "FIX.csv"
@@ -104,7 +104,7 @@ Public Class CreateMailTests
     End Sub
 
     <Test>
-    Public Sub J11_ContactMailWithTwoAttachments_InContactWaitBox()
+    Public Sub ContactMailWithTwoAttachments_InContactWaitBox()
         Dim frm As NAAG10 = NewMail("連絡送信")
         Dim strKakuNo As String = frm.txtSeirNo.Text
         frm.lstTempFile.Items.Add(WorkFile("a.txt", "A"))
@@ -123,7 +123,7 @@ Public Class CreateMailTests
     End Sub
 
     <Test>
-    Public Sub J11_ZeroByteFileAndTooManyAttachments_Refused()
+    Public Sub ZeroByteFileAndTooManyAttachments_Refused()
         Dim frm As NAAG10 = NewMail("データ送信")
         frm.txtDataFile.Text = WorkFile("EMPTY.csv", "")
         frm.txtConvCsvFile.Text = "EMPTY.csv"
@@ -139,7 +139,7 @@ Public Class CreateMailTests
     End Sub
 
     <Test>
-    Public Sub J13_TestMail_Queued()
+    Public Sub TestMail_Queued()
         Dim frm As New NAAG12
         Run(frm, "NAAG12_Activated")
         frm.txtTextSubject.Text = "疎通確認"
@@ -151,7 +151,7 @@ Public Class CreateMailTests
     End Sub
 
     <Test>
-    Public Sub J14_DeleteWaitingMail_RemovesRowsAndFolder()
+    Public Sub DeleteWaitingMail_RemovesRowsAndFolder()
         Dim frmTest As New NAAG12
         Run(frmTest, "NAAG12_Activated")
         Run(frmTest, "cmdGoRun_Click")

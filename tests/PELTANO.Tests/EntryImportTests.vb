@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
 
-' J25 取込: エントリー機能の作成済CSV（NAAG30: S/T ユーザ, NAAG31: H ユーザ）
+' 取込: エントリー機能の作成済CSV（NAAG30: S/T ユーザ, NAAG31: H ユーザ）
 <TestFixture>
 Public Class EntryImportTests
 
@@ -23,7 +23,7 @@ Public Class EntryImportTests
         m_Box.Dispose()
     End Sub
 
-    ' --- J7 取込（S ユーザ、起動時と同じ）: 出力フォルダのCSVのうちコントロールレコードが合うものだけ一覧する
+    ' --- 取込（S ユーザ、起動時と同じ）: 出力フォルダのCSVのうちコントロールレコードが合うものだけ一覧する
     <Test>
     Public Sub Import_SUser_ListsCsvWithOwnControlRecord()
         Dim strDir = StartAs("S00002345678")
@@ -38,7 +38,7 @@ Public Class EntryImportTests
         End Using
     End Sub
 
-    ' --- J8 メール作成（S ユーザ）: 2件で送信待ちに2通、CSVはﾒｰﾙ登録済へ、○
+    ' --- メール作成（S ユーザ）: 2件で送信待ちに2通、CSVはﾒｰﾙ登録済へ、○
     <Test>
     Public Sub MakeMail_SUser_TwoCsvQueueTwoMails()
         Dim strDir = StartAs("S00002345678")
@@ -50,7 +50,7 @@ Public Class EntryImportTests
         End Using
     End Sub
 
-    ' --- J8 簡易チェック: 形式誤りのCSVは × で止まり、エラーリストを印刷できる
+    ' --- 簡易チェック: 形式誤りのCSVは × で止まり、エラーリストを印刷できる
     <Test>
     Public Sub MakeMail_MalformedCsv_OffersErrorListAndSkips()
         Dim strDir = StartAs("S00002345678")
@@ -67,7 +67,7 @@ Public Class EntryImportTests
         Assert.AreEqual(0, SendWaitCount())
     End Sub
 
-    ' --- J8 選択なし
+    ' --- 選択なし
     <Test>
     Public Sub MakeMail_NothingSelected_SaysSo()
         Dim strDir = StartAs("S00002345678")
@@ -79,7 +79,7 @@ Public Class EntryImportTests
         Assert.AreEqual({"送信可能ファイルが選択されていません。" & vbCrLf & "送信可能ファイルを選択して下さい。"}, m_Box.Texts)
     End Sub
 
-    ' --- J9 削除（S ユーザ）
+    ' --- 削除（S ユーザ）
     <Test>
     Public Sub Delete_SUser_RemovesFileAfterPrompt()
         Dim strDir = StartAs("S00002345678")
@@ -92,7 +92,7 @@ Public Class EntryImportTests
         Assert.IsFalse(File.Exists(Path.Combine(strDir.Replace("\", "/"), "SDEL01.csv")))
     End Sub
 
-    ' --- J10 + J11 取込・メール作成（H ユーザ、暗号化あり）
+    ' --- 取込・メール作成（H ユーザ、暗号化あり）
     <Test>
     Public Sub MakeMail_HUser_TwoCsvQueueTwoEncryptedMails()
         Dim strDir = StartAs("H00002345678", 1)
@@ -111,7 +111,7 @@ Public Class EntryImportTests
         Next
     End Sub
 
-    ' --- J12 削除（H ユーザ）
+    ' --- 削除（H ユーザ）
     <Test>
     Public Sub Delete_HUser_RemovesFileAfterPrompt()
         Dim strDir = StartAs("H00002345678")

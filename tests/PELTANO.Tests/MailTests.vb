@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
 
-' J12 取消ﾒｰﾙ作成, J15 ﾒｰﾙ送信, J16/J17 ﾒｰﾙ受信・送受信, J18 自動受信, J19 ﾒｰﾙ選択受信, 送受信ログ(NAAG41):
+' 取消ﾒｰﾙ作成, ﾒｰﾙ送信, ﾒｰﾙ受信・送受信, 自動受信, ﾒｰﾙ選択受信, 送受信ログ(NAAG41):
 ' 実サーバ(postfix 127.0.0.1:25 / dovecot :110)に対して、プログラム自身の処理を通す。
 ' センターの返信は SMTP で利用者のメールボックスに入れる。
 <TestFixture>

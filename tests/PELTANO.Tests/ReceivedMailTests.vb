@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Windows.Forms
 
-' J07/J08 Web表示, J21-J24 受信メールの画面。受信メールはメール受信(HanyoRG)と同じく R_Mail に
+' Web表示, 受信メールの画面。受信メールはメール受信(HanyoRG)と同じく R_Mail に
 ' body.txt と添付を置き、NAAP01_DensoTbl_Write_Proc で登録する。
 <TestFixture>
 Public Class ReceivedMailTests
@@ -114,7 +114,7 @@ Public Class ReceivedMailTests
     End Function
 
     <Test>
-    Public Sub J22_DecryptRetry_WrongThenRightPassword()
+    Public Sub DecryptRetry_WrongThenRightPassword()
         Dim strKakuNo = Receive61("other999")
         Assert.AreEqual("6", Field(strKakuNo, "N0010_ANSERKBN"))
         ' NAAG00 が NAAG21 を開く前の AES 再復号: 登録パスワードでは復号できず「異常終了」
@@ -167,7 +167,7 @@ Public Class ReceivedMailTests
     End Function
 
     <Test>
-    Public Sub J23_AttachmentOptions_ExtractConvertPrintKyufuWeb()
+    Public Sub AttachmentOptions_ExtractConvertPrintKyufuWeb()
         Dim strKakuNo = Receive61(PWD)
         Dim frm = OpenForm("NAAG21", "R1C3M1")
         Assert.AreEqual(4, frm.lstListView.Items.Count)
@@ -199,7 +199,7 @@ Public Class ReceivedMailTests
 
     ' 特別徴収(N)の形式変換: 解凍先の出力フォルダにある CSV 以外のファイルが残る
     <Test>
-    Public Sub J23_NUserConvert_KeepsNonCsvEntries()
+    Public Sub NUserConvert_KeepsNonCsvEntries()
         Login("N00001234567")
         Receive61(PWD)
         Dim frm = OpenForm("NAAG21", "R1C3M1")
@@ -210,7 +210,7 @@ Public Class ReceivedMailTests
 
     ' 高額合算(H)ユーザの帳票印刷: エントリー機能（DSN N_KEntryDB のフォルダ）の NKC41.exe に List\NAAWK を渡す
     <Test>
-    Public Sub J23_HUserPrint_StartsNKC41OfEntryFolder()
+    Public Sub HUserPrint_StartsNKC41OfEntryFolder()
         Login("H00001234567")
         Receive61(PWD)
         NAAP01.g_lngPrintSW = 1
@@ -229,7 +229,7 @@ Public Class ReceivedMailTests
     End Function
 
     <Test>
-    Public Sub J24_PrintInfo_SavePdfOpenPdfAndPrintXcp()
+    Public Sub PrintInfo_SavePdfOpenPdfAndPrintXcp()
         Dim strKakuNo = Receive81()
         Assert.AreEqual("81", Field(strKakuNo, "N0010_DENBNSBT"))
         Dim frm = OpenForm("NAAG24", "R1C4M1")
@@ -273,7 +273,7 @@ Public Class ReceivedMailTests
     End Function
 
     <Test>
-    Public Sub J21_SentMailDetails_HistoryErrorsCsvErrWebInfoAttachments()
+    Public Sub SentMailDetails_HistoryErrorsCsvErrWebInfoAttachments()
         Dim strSent = Sent()
         ' 登録通知（様式エラーあり）: CsvErr.txt と TransmitInfo.txt 付き
         Dim strReply = Receive("transmit regist", "登録通知" & vbCrLf & "様式エラーがあります。" & vbCrLf, New Dictionary(Of String, Byte()) From {
@@ -313,7 +313,7 @@ Public Class ReceivedMailTests
     End Sub
 
     <Test>
-    Public Sub J23_NumberUser_Encs01DecryptAndOutputFlag()
+    Public Sub NumberUser_Encs01DecryptAndOutputFlag()
         Login("A00001234567")
         ' ENCS01 の鍵（データ種別 = ユーザID の末尾を 0 に）と、その鍵で暗号化した zip
         Directory.CreateDirectory(AppDir & "/System/Key")
@@ -342,13 +342,13 @@ Public Class ReceivedMailTests
     End Sub
 
     <Test>
-    Public Sub J07_PasswordChange_OpensPasswordPage()
+    Public Sub PasswordChange_OpensPasswordPage()
         Forms.NAAG00.mnuChangePassword.PerformClick()
         Assert.AreEqual("https://127.0.0.1/password/", SHDocVw.InternetExplorer.LastUrl)
     End Sub
 
     <Test>
-    Public Sub J08_TekiseiWeb_OpensUrlAddInfoPage()
+    Public Sub TekiseiWeb_OpensUrlAddInfoPage()
         Forms.NAAG00.mnuInternetExplorer.PerformClick()
         Assert.AreEqual("https://127.0.0.1/tekisei/", SHDocVw.InternetExplorer.LastUrl)
     End Sub

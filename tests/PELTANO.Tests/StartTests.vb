@@ -1,6 +1,6 @@
 Imports System.IO
 
-' 起動・ログイン・設定・ユーザ情報（J01, J02, J09, J10, J31, J32）
+' 起動・ログイン・設定・ユーザ情報
 <TestFixture>
 Public Class StartTests
 

@@ -2,8 +2,8 @@ Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
 
-' J26-J30 プログラム更新（FTP: 127.0.0.1 の共有サーバ、ReleaseVersion5.ini は PELTANO 1.0.1 を提供）と
-' J20 の FTP 部分。レジストリは共有のまま読むだけ（PELTANO 1.0.0）。「最新」はメモリ上の版で作る。
+' プログラム更新（FTP: 127.0.0.1 の共有サーバ、ReleaseVersion5.ini は PELTANO 1.0.1 を提供）と
+' 送受信後の更新確認の FTP 部分。レジストリは共有のまま読むだけ（PELTANO 1.0.0）。「最新」はメモリ上の版で作る。
 <TestFixture>
 Public Class UpdateTests
 
@@ -56,7 +56,7 @@ Public Class UpdateTests
     End Sub
 
     <Test>
-    Public Sub J26_Receive_NewerOnServer_DownloadsRecordsAndOffersInstall()
+    Public Sub Receive_NewerOnServer_DownloadsRecordsAndOffersInstall()
         Dim msgs As String = Receive(DialogResult.No)
         StringAssert.Contains("プログラムのインストールを始めます", msgs)
         Assert.AreEqual(New FileInfo("/tmp/peltano-srv/ftp/PELTANOUpdate.exe").Length, New FileInfo(DownloadDir & "\PELTANOUpdate.exe").Length)
@@ -67,14 +67,14 @@ Public Class UpdateTests
     End Sub
 
     <Test>
-    Public Sub J26_Receive_NothingNewer_SaysLatest()
+    Public Sub Receive_NothingNewer_SaysLatest()
         NAAP01.g_tblDownloadSoft(0).strHexVersion = "01000001"
         Assert.AreEqual("ご利用のプログラムは最新です。", Receive(DialogResult.OK))
         Assert.IsNull(N9020("N9020_APPKBN"))
     End Sub
 
     <Test>
-    Public Sub J26_Receive_ServerUnreachable_ReportsConnectionError()
+    Public Sub Receive_ServerUnreachable_ReportsConnectionError()
         NAAP01.g_strConnIpAddr = "127.0.0.1:2"
         Dim msgs As String = Receive(DialogResult.OK)
         StringAssert.StartsWith("サーバ(FTP)と接続中にエラーが発生しました。", msgs)
@@ -82,7 +82,7 @@ Public Class UpdateTests
     End Sub
 
     <Test>
-    Public Sub J27_NAAG61_Save_WritesSwitchesToIni()
+    Public Sub NAAG61_Save_WritesSwitchesToIni()
         Dim ini As String = AppDir & "\N_DensoEx.ini"
         Dim saved As String = File.ReadAllText(ini)
         Try
@@ -103,9 +103,9 @@ Public Class UpdateTests
     End Sub
 
     <Test>
-    Public Sub J28_NAAG26_CopiesToChosenFolderAndMarksYobi4()
+    Public Sub NAAG26_CopiesToChosenFolderAndMarksYobi4()
         ShowProgramBox()
-        Dim dest As String = Path.Combine(Path.GetTempPath(), "issue4-naag26")
+        Dim dest As String = Path.Combine(Path.GetTempPath(), "naag26")
         Directory.CreateDirectory(dest)
         Try
             Using a As New MsgBoxAnswerer(DialogResult.OK)
@@ -125,7 +125,7 @@ Public Class UpdateTests
     End Sub
 
     <Test>
-    Public Sub J29_NAAG62_DeletesRowAndFile()
+    Public Sub NAAG62_DeletesRowAndFile()
         ShowProgramBox()
         Using a As New MsgBoxAnswerer(DialogResult.OK)
             Dim f As New NAAG62
@@ -138,7 +138,7 @@ Public Class UpdateTests
     End Sub
 
     <Test>
-    Public Sub J30_DensoStart_UnappliedDownload_IsOffered()
+    Public Sub DensoStart_UnappliedDownload_IsOffered()
         Receive(DialogResult.No)
         Using a As New MsgBoxAnswerer(DialogResult.No)
             NAAP01.DENSO_START()
@@ -148,7 +148,7 @@ Public Class UpdateTests
     End Sub
 
     <Test>
-    Public Sub J20_NAAG40Helpers_FetchReleaseListAndSchedule()
+    Public Sub NAAG40Helpers_FetchReleaseListAndSchedule()
         Using a As New MsgBoxAnswerer(DialogResult.OK)
             Assert.IsTrue(Forms.NAAG60.NAAP01_Down_ReleaseVersion_INI("127.0.0.1", USER_ID, "pass1234", "", NAAP01.g_DownLoadToDir, "ReleaseVersion5.ini"), a.All)
             StringAssert.Contains("[PELTANO]", File.ReadAllText(DownloadDir & "\ReleaseVersion5.ini"))
