@@ -943,8 +943,7 @@ FormLoad_ERR:
                 '【独立なし】データ送信用メールアドレス　K_Domainに基づいてコンボボックス選択を行う 
                 If VB.Left(strUserID, 1) = "K" Or VB.Left(strUserID, 1) = "H" Or VB.Left(strUserID, 1) = "F" Or VB.Left(strUserID, 1) = "J" Then
                     ' The T/S and N indexes follow the layout chosen by g_lngKaigoSysDispFlag.
-                    ' IDs starting with other letters leave the system
-                    ' combo unchanged.
+                    ' IDs starting with other letters leave the system combo unchanged.
                     cmbSystem.SelectedIndex = 0
 
                     iTmpReturnCode = GetPrivateProfileInt("Display Flag", "EncDispFlag", 0, My.Application.Info.DirectoryPath & "\N_Denso.ini")

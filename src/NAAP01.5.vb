@@ -64,8 +64,9 @@ Partial Module NAAP01
         strSQL = "SELECT * FROM N0010_DENSOTBL WHERE N0010_OWNNO='" & Replace(g_strOwnNo, "'", "''") & "' AND N0010_ANSERKBN='1' AND N0010_RECYCLEKBN='0' ORDER BY N0010_SRDATE;"
 
         ' All N0010 and N0005 updates of this run share one transaction, which is committed at the
-        ' end or on an attachment delete error, or rolled back in ProcErr. If a later step raises an error, the ANSERKBN='2' marks
-        ' of mails already sent are undone, so those records are picked up again on the next run.
+        ' end or on an attachment delete error, or rolled back in ProcErr. If a later step raises an
+        ' error, the ANSERKBN='2' marks of mails already sent are undone, so those records are
+        ' picked up again on the next run.
         g_objADOCn.BeginTrans()
         rsN0010_DensoTbl.Open(strSQL, g_objADOCn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
 
