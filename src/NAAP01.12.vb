@@ -76,8 +76,7 @@ Partial Module NAAP01
         ' Newest N0010_SRDATE first, and N0010_KAKUNO breaks ties within the same date.
         strSQL = strSQL & "ORDER BY N0010_SRDATE DESC, N0010_KAKUNO DESC;"
 
-        ' Cursor type 1 and lock type 1 are the ADO keyset cursor and read-only lock.
-        ObjADORs.Open(strSQL, g_objADOCn, 1, 1)
+        ObjADORs.Open(strSQL, g_objADOCn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
 
         ' No rows still returns True, leaving the new headers over an empty list.
         If ObjADORs.EOF = True Then
@@ -225,7 +224,7 @@ ErrorHandler:
         strSQL = strSQL & " ORDER BY N9020_APPKBN, N9020_RELEASEDATE"
 
 
-        ObjADORs.Open(strSQL, g_objADOCn, 1, 1)
+        ObjADORs.Open(strSQL, g_objADOCn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
 
         If ObjADORs.EOF = True Then
             NAAP01_RenProg_View = True

@@ -484,9 +484,9 @@ ErrorHandle:
                  " AND N9020_APPKBN = '" & Replace(stuVersionHistory.strTblAppKbn, "'", "''") & "'" & _
                  " AND N9020_RELEASEDATE = #" & stuVersionHistory.dtTblReleaseDate & "#"
 
-        ' 1 and 2 are the ADO values for adOpenKeyset and adLockPessimistic, so the row can be
-        ' updated through the recordset. Only the first matching row is changed.
-        objRs.Open(strSQL, g_objADOCn, 1, 2)
+        ' A keyset cursor with pessimistic locking lets the row be updated through the recordset.
+        ' Only the first matching row is changed.
+        objRs.Open(strSQL, g_objADOCn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
 
         If objRs.EOF = False Then
 
@@ -552,7 +552,7 @@ ErrorHandle:
                 " WHERE N9020_APPKBN = '" & Replace(strAppKbn, "'", "''") & "'" & _
                 " AND N9020_RELEASEDATE = #" & dteRelDate & "#"
 
-        objRs.Open(strSQL, g_objADOCn, 1, 2)
+        objRs.Open(strSQL, g_objADOCn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
 
         If objRs.EOF = False Then
 
