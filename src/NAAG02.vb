@@ -142,7 +142,7 @@ Friend Class NAAG02
 
                     intRet = DecryptProc(strOutFileNm, strWkFileNm, Me.txtEncPassword.Text)
                     ' Here a failed file is skipped silently; it is reported only through the
-                    ' count check at 479.
+                    ' count check after the loop.
                     If intRet = 0 Then 'パスワードが一致した場合
                         intFileCount = intFileCount + 1
                         ' True overwrites an existing decrypted file of the same name.
@@ -224,7 +224,7 @@ Friend Class NAAG02
                                     DKbn = Mid(strResultArcFiles(intI), 1, 3)
 
                                     ' Takes the six characters at positions 16 to 21 of the first
-                                    ' ".xcp" entry. The ".pdf" case at 542 takes positions 5 to 10
+                                    ' ".xcp" entry. The ".pdf" case below takes positions 5 to 10
                                     ' instead, so the two formats are not interchangeable.
                                     strCdNew = Mid(strResultArcFiles(intI), 16, 6)
                                     intFileCount = intResultCnt
@@ -330,7 +330,7 @@ Friend Class NAAG02
                     MsgBox("パスワードが違うため復号化できません。" & vbCrLf & vbCrLf & "再度、正しいパスワードを入力し実行して下さい。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, Me.Text)
                     Exit Sub
                 End If
-                ' Dir() with no arguments returns the next match of the pattern given at 493/496.
+                ' Dir() with no arguments returns the next match of the pattern given before the loop.
                 ' Any Dir call with a pattern made between these two points would restart or
                 ' replace that enumeration.
                 strOrgFileNm = Dir()

@@ -49,8 +49,8 @@ Partial Friend Class NAAG03
 		' 534 matches on this value. If NAAG00 has no focused row, the error goes to
 		' NAAG03_Load_Err.
 		txtSeirNo.Text = NAAG00.lstListView.FocusedItem.SubItems(11).Text
-		' Left empty so the attachment folder at 587 always resolves to S_Mail\S_<KakuNo>\Files
-		' during load. The real type is only filled in at 619.
+		' Left empty so the attachment folder below always resolves to S_Mail\S_<KakuNo>\Files
+		' during load. The real type is only filled in after the list is read.
 		txtDenbnSbt.Text = ""
 		txtParam.Text = NAAG00.lstListView.FocusedItem.SubItems(10).Text
 		
@@ -59,7 +59,7 @@ Partial Friend Class NAAG03
 			.Items.Clear()
 			.Columns.Clear()
 			' Column 0 has width 0 and holds the loop index. Columns 1–5 are filled by the loop,
-			' and column 5 is read back as the management number at 772.
+			' and column 5 is read back as the management number on a row click.
 			.Columns.Add("", "", 0)
 			.Columns.Add("", "電文種別", 248)
 			.Columns.Add("", "整理番号", 104)
@@ -131,11 +131,11 @@ Partial Friend Class NAAG03
 		Else
 			strFILEPASS = My.Application.Info.DirectoryPath & "\System\MailData\" & g_strOwnNo & "\R_Mail\R_" & txtKakuNo.Text & "\Files"
 		End If
-		' Global path reset on every row click at 805.
+		' Global path reset on every row click.
 		g_StrFilePassCSVTXT = strFILEPASS
 		' Dir with no arguments continues the same listing and returns an empty string when done,
 		' which ends the loop. Only csverr.txt and transmitinfo.txt are listed, case-insensitive.
-		' Their ImageKey later picks the viewer at 707.
+		' Their ImageKey later picks the viewer when it is double-clicked.
 		strFILE = Dir(strFILEPASS & "\*.*", FileAttribute.Normal)
         Do Until strFILE = Nothing
             ''SR_No.00657 2010.08.31 指定した拡張子のファイルだけを表示する 追加START----------------------------------
@@ -162,7 +162,7 @@ Partial Friend Class NAAG03
 		Else
 			txtText.Text = strWORK
 		End If
-        ' Takes the type from the first query row, not from the row matched at 575.
+        ' Takes the type from the first query row, not from the row matched above.
         txtDenbnSbt.Text = Q0010MAILTBL(0).strTblDenbnSbt
 		'// パス情報の取得
 		If txtDenbnSbt.Text Like "A*" Or txtDenbnSbt.Text Like "C*" Or txtDenbnSbt.Text Like "E*" Or txtDenbnSbt.Text Like "G*" Or txtDenbnSbt.Text Like "I*" Or txtDenbnSbt.Text Like "K*" Or txtDenbnSbt.Text Like "M*" Or txtDenbnSbt.Text Like "O*" Or txtDenbnSbt.Text Like "Q*" Or txtDenbnSbt.Text Like "S*" Or txtDenbnSbt.Text Like "U*" Or txtDenbnSbt.Text Like "W*" Or txtDenbnSbt.Text Like "Y*" Then
@@ -356,7 +356,7 @@ lstListViewAddFil_DblClick_Err:
 
         '// パス情報の取得
         If txtDenbnSbt.Text Like "A*" Or txtDenbnSbt.Text Like "C*" Or txtDenbnSbt.Text Like "E*" Or txtDenbnSbt.Text Like "G*" Or txtDenbnSbt.Text Like "I*" Or txtDenbnSbt.Text Like "K*" Or txtDenbnSbt.Text Like "M*" Or txtDenbnSbt.Text Like "O*" Or txtDenbnSbt.Text Like "Q*" Or txtDenbnSbt.Text Like "S*" Or txtDenbnSbt.Text Like "U*" Or txtDenbnSbt.Text Like "W*" Or txtDenbnSbt.Text Like "Y*" Then
-            ' The attachment list reads Files here, while the toolbar check at 822 reads WorkFiles
+            ' The attachment list reads Files here, while the toolbar check below reads WorkFiles
             ' for the same types.
             strFILEPASS = My.Application.Info.DirectoryPath & "\System\MailData\" & g_strOwnNo & "\S_Mail\S_" & txtKakuNo.Text & "\Files"
         Else

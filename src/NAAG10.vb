@@ -69,7 +69,7 @@ Friend Class NAAG10
 	Private Sub DenbnSBT_Set()
 		
         ' Loads the message types allowed for this user into m_StrDenbSbt and the combo. Any error
-        ' ends the method with no message.
+        ' shows a message and ends the method.
         Dim strSQL As String
         Dim RecordSet As ADODB.Recordset
         Dim intCnt As Short
