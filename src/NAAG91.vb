@@ -1597,7 +1597,6 @@ cmdGoRun_ERR:
         Dim intDelimitedPos As Short
         Dim objArrySet As Object
         Dim strDataSet As String
-        Dim intFindPoint As Short
 
         'セクション部の読込み
         lngSize = GetPrivateProfileSection(LCNS_DAT_SEC_RENGOKAICD, lpSectionList, 1024, s_InitialDATName)
@@ -1615,8 +1614,7 @@ cmdGoRun_ERR:
                 strDataSet = objArrySet(intLoopCnt)
                 ' This is a case-insensitive comparison with the whole value right of "=", so
                 ' only an entry whose code equals the given one matches. The first match wins.
-                intFindPoint = InStr(1, strDataSet, sp_keyname, CompareMethod.Text)
-                If intFindPoint > 0 AndAlso StrComp(Trim(Mid(strDataSet, intDelimitedPos + 2)), sp_keyname, CompareMethod.Text) = 0 Then
+                If StrComp(Trim(Mid(strDataSet, intDelimitedPos + 2)), sp_keyname, CompareMethod.Text) = 0 Then
                     funcFindList_cmbSyozoku = intLoopCnt
                     Exit For
                 End If
