@@ -95,6 +95,7 @@ ErrorHandler:
         ' Each retry loop makes up to g_lRetry + 1 attempts, sleeping g_lRetrySleep ms after each
         ' failed one. With g_lRetry = 2 that is three tries and up to three sleeps.
         For lRtry = 0 To g_lRetry
+            Err.Clear()
             FileOpen(fp, sConFolder & "\Subject.txt", OpenMode.Input)
             If (Err.Number = 0) Then
                 Exit For
@@ -107,6 +108,7 @@ ErrorHandler:
         End If
 
         For lRtry = 0 To g_lRetry
+            Err.Clear()
             g_sSubject = LineInput(fp)
             If (Err.Number = 0) Then
                 Exit For
@@ -125,6 +127,7 @@ ErrorHandler:
         fp = CShort(FreeFile())
         On Error Resume Next
         For lRtry = 0 To g_lRetry
+            Err.Clear()
             FileOpen(fp, sConFolder & "\headerad.txt", OpenMode.Input)
             If (Err.Number = 0) Then
                 Exit For
@@ -141,6 +144,7 @@ ErrorHandler:
         g_sHeaderAd = Nothing
         While Not EOF(fp)
             For lRtry = 0 To g_lRetry
+                Err.Clear()
                 sLine = LineInput(fp)
                 If (Err.Number = 0) Then
                     Exit For
@@ -161,6 +165,7 @@ ErrorHandler:
         fp = CShort(FreeFile())
         On Error Resume Next
         For lRtry = 0 To g_lRetry
+            Err.Clear()
             FileOpen(fp, sConFolder & "\to.txt", OpenMode.Input)
             If (Err.Number = 0) Then
                 Exit For
@@ -173,6 +178,7 @@ ErrorHandler:
         End If
 
         For lRtry = 0 To g_lRetry
+            Err.Clear()
             g_sTo = LineInput(fp)
             If (Err.Number = 0) Then
                 Exit For
@@ -180,12 +186,17 @@ ErrorHandler:
             Sleep(g_lRetrySleep)
         Next
 
+        If (Err.Number <> 0) Then
+            GoTo 99999
+        End If
+
         On Error GoTo 99999
         FileClose(fp)
 
         fp = CShort(FreeFile())
         On Error Resume Next
         For lRtry = 0 To g_lRetry
+            Err.Clear()
             FileOpen(fp, sConFolder & "\from.txt", OpenMode.Input)
             If (Err.Number = 0) Then
                 Exit For
@@ -197,12 +208,17 @@ ErrorHandler:
         End If
 
         For lRtry = 0 To g_lRetry
+            Err.Clear()
             g_sFrom = LineInput(fp)
             If (Err.Number = 0) Then
                 Exit For
             End If
             Sleep(g_lRetrySleep)
         Next
+
+        If (Err.Number <> 0) Then
+            GoTo 99999
+        End If
 
         On Error GoTo 99999
         FileClose(fp)
@@ -215,6 +231,7 @@ ErrorHandler:
 
         On Error Resume Next
         For lRtry = 0 To g_lRetry
+            Err.Clear()
             ' Output mode truncates any existing date.txt.
             FileOpen(fp, sConFolder & "\date.txt", OpenMode.Output, OpenAccess.Write)
             If (Err.Number = 0) Then
@@ -227,6 +244,7 @@ ErrorHandler:
         End If
 
         For lRtry = 0 To g_lRetry
+            Err.Clear()
             ' Invariant info gives English day and month abbreviations. The +0900 offset is
             ' literal text and does not come from the machine's time zone.
             PrintLine(fp, g_dDate.ToString("ddd, dd MMM yyyy HH:mm:ss +0900", System.Globalization.DateTimeFormatInfo.InvariantInfo))
@@ -246,6 +264,7 @@ ErrorHandler:
         fp = CShort(FreeFile())
         On Error Resume Next
         For lRtry = 0 To g_lRetry
+            Err.Clear()
             FileOpen(fp, sConFolder & "\body.txt", OpenMode.Input)
             If (Err.Number = 0) Then
                 Exit For
@@ -259,6 +278,7 @@ ErrorHandler:
         g_sBody = Nothing
         While Not EOF(fp)
             For lRtry = 0 To g_lRetry
+                Err.Clear()
                 sRead = LineInput(fp)
                 If (Err.Number = 0) Then
                     Exit For
@@ -333,6 +353,7 @@ ErrorHandler:
         Dim lRtry As Integer
         On Error Resume Next
         For lRtry = 0 To g_lRetry
+            Err.Clear()
             ' One file per day, opened in append mode.
             FileOpen(fp, My.Application.Info.DirectoryPath & "\System\Log\SndLog_" & dNow.ToString("yyyyMMdd") & ".log", OpenMode.Append, OpenAccess.Write)
             If (Err.Number = 0) Then
@@ -346,6 +367,7 @@ ErrorHandler:
         End If
 
         For lRtry = 0 To g_lRetry
+            Err.Clear()
             ' All retries write the same timestamp. The "/" in the format becomes the current
             ' culture's date separator.
             sFileName = dNow.ToString("yyyy/MM/dd HH:mm:ss") & " | " & _

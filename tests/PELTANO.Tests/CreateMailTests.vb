@@ -87,6 +87,14 @@ Public Class CreateMailTests
         Dim strNext As String = ""
         NAAP01.NAAP01_KakuNo_Get(strNext, lngErr, strMsg)
         Assert.AreEqual(CLng(strKakuNo) + 1, CLng(strNext))
+        ' 一度目に開けなかった Subject.txt も再試行で読めれば成功
+        HanyoSB01.g_lRetry = 2 : HanyoSB01.g_lRetrySleep = 500
+        File.Move(strDir & "/Subject.txt", strDir & "/Subject.tmp")
+        Threading.Tasks.Task.Delay(200).ContinueWith(Sub(t) File.Move(strDir & "/Subject.tmp", strDir & "/Subject.txt"))
+        Assert.IsTrue(HanyoSB01.HanyoSB01_CheckContactFolder(strDir, lngErr, strMsg), strMsg)
+        ' 空の to.txt は前のフォルダの宛先を残さずエラー
+        File.WriteAllText(strDir & "/to.txt", "")
+        Assert.IsFalse(HanyoSB01.HanyoSB01_CheckContactFolder(strDir, lngErr, strMsg))
     End Sub
 
     <Test>
