@@ -898,9 +898,11 @@ autodatetime_DblClick_err:
     Exit Function
 
 ' Any trapped runtime error returns -2. The caller reports this as an I/O error and processes no
-' further files.
+' further files. A mail folder already made is removed, as on the other failures.
 Err_trap:
     CreateCsvToMail = -2
+    On Error Resume Next
+    If strPath <> "" Then fs.DeleteFolder(strPath, True)
     Exit Function
   End Function
 

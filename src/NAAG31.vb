@@ -862,6 +862,9 @@ Err_Proc:
         intErrCode = Err.Number
         strErrReason = Err.Description
         CreateCsvToMail = CreateCsvToMail
+        ' A mail folder already made is removed, as on the other failures.
+        On Error Resume Next
+        If strLogFile <> "" Then objFS.DeleteFolder(strLogFile, True)
         Exit Function
 
     End Function

@@ -111,6 +111,21 @@ Public Class EntryImportTests
         Next
     End Sub
 
+    ' --- 作成途中の実行時エラー（作業フォルダ Conv がない）: 作りかけのメールフォルダを残さない
+    <Test>
+    Public Sub MakeMail_RuntimeError_LeavesNoMailFolder()
+        For Each strUser In {"S00002345678", "H00002345678"}
+            Dim strDir = StartAs(strUser)
+            WriteCsv(strDir, "DATA01.csv", If(strUser.StartsWith("S"), CTL_S, CTL_H), "2,A001,100")
+            Directory.Delete(Path.Combine(AppDir, "System/Temp/Conv"), True)
+            Using f As Form = If(strUser.StartsWith("S"), OpenNAAG30(), OpenNAAG31())
+                CType(f.Controls.Find("cmdMakeMail", True)(0), Button).PerformClick()
+            End Using
+            Directory.CreateDirectory(Path.Combine(AppDir, "System/Temp/Conv"))
+            Assert.AreEqual(0, Directory.GetDirectories(Path.Combine(AppDir, "System/MailData/" & NAAP01.g_strOwnNo & "/S_Mail")).Length)
+        Next
+    End Sub
+
     ' --- 削除（H ユーザ）
     <Test>
     Public Sub Delete_HUser_RemovesFileAfterPrompt()
