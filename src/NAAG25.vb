@@ -44,12 +44,15 @@ Friend Class NAAG25
 
         On Error GoTo ErrHandler
 
-        ' This overwrites g_strFormObjectName, which the NAAG01 checks below read. The dialog is
-        ' disposed after it closes.
+        ' NAAG50 takes its URL from g_strFormObjectName. The caller's name is put back afterwards,
+        ' because the NAAG01 checks below read it on the next run. The dialog is disposed after it
+        ' closes.
         If _optKinou_1.Checked = True Then
+            strTmp = g_strFormObjectName
             g_strFormObjectName = Me.Name
             NAAG50.ShowDialog()
             NAAG50.Dispose()
+            g_strFormObjectName = strTmp
             Exit Sub
         Else
             If txtOutFile.Text = "" Then

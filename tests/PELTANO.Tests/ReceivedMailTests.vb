@@ -208,6 +208,28 @@ Public Class ReceivedMailTests
         FileAssert.Exists(frm.txtOutFile.Text.Replace("\", "/") & "/S11_202406_00001.pdf")
     End Sub
 
+    ' 特別徴収(N)の添付確認: Web表示のあとの解凍保存も NAAG01 から開いたときの dta 変換をする
+    <Test>
+    Public Sub NUserAttachment_SaveAfterWebStillConverts()
+        Login("N00001234567")
+        Dim strSent = Sent()
+        Receive("transmit regist", "登録通知" & vbCrLf, New Dictionary(Of String, Byte()), , , "0000000000" & strSent & ",Success,,,")
+        Dim frm = OpenForm("NAAG01", "R1C1M2")
+        For Each it As ListViewItem In frm.lstListView.Items
+            If it.SubItems(6).Text = strSent Then frm.lstListView.FocusedItem = it : it.Selected = True
+        Next
+        NAAP01.g_strFormObjectName = "NAAG01"
+        Dim g25 = Forms.NAAG25
+        g25.Show()
+        g25._optKinou_1.Checked = True
+        Run(g25, "cmdGoRun_Click")
+        g25._optKinou_0.Checked = True
+        g25.txtOutFile.Text = NewFolder("NTenpu")
+        StringAssert.Contains("指定されたフォルダに出力しました", Run(g25, "cmdGoRun_Click"))
+        FileAssert.Exists(AppDir & "/Out/NTenpu/S11DATA.dta")
+        frm.Close()
+    End Sub
+
     ' 高額合算(H)ユーザの帳票印刷: エントリー機能（DSN N_KEntryDB のフォルダ）の NKC41.exe に List\NAAWK を渡す
     <Test>
     Public Sub HUserPrint_StartsNKC41OfEntryFolder()
